@@ -180,6 +180,15 @@ Public Module Common
         NONE
         ROW
     End Enum
+    ''' <summary>
+    ''' Budget item sort preference kept in gSettings.BISortPreference; each value equals its
+    ''' SORT_ORDER counterpart.
+    ''' </summary>
+    Public Enum BISortOrder
+        MMDDYYYY = SORT_ORDER.DATE_MMDDYYYY
+        YYYYMMDD = SORT_ORDER.DATE_YYYYMMDD
+        RowOrder = SORT_ORDER.ROW
+    End Enum
 
     ''' <summary>
     ''' Builds the message, writes it to the trace when tracing is on, and returns the user's button

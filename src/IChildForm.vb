@@ -11,6 +11,7 @@ Friend Interface IChildForm
     Sub ColumnWidths(ByVal Action As COLWIDTH)
     Sub AddCategory()
     ReadOnly Property BudgetItems() As clsBudgetItems
+    ReadOnly Property AccountTransactions() As clsATClass.clsAccountTransactions
     Sub ChangeMode(ByVal NewMode As BIMODE)
     Property CheckOffEnabled() As Boolean
     Sub CheckOffItem()

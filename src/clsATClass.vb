@@ -1353,7 +1353,7 @@ Public Class clsATClass
                 Dim szDate As String
 
                 If Trim(szTemp(0)) = "" Then szTemp(0) = Month(Now)
-                If Trim(szTemp(1)) = "" Then szTemp(1) = Day(Now)
+                If Trim(szTemp(1)) = "" Then szTemp(1) = DateAndTime.Day(Now)
                 If Trim(szTemp(2)) = "" Then
                     'No year, so use the current year
                     szTemp(2) = Year(Now)

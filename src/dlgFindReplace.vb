@@ -612,7 +612,7 @@ Public Class dlgFindReplace
     ''' compared as text.
     ''' </summary>
     Private Function CheckATRow(ByVal Row As Integer, ByVal ATs As clsATClass.clsAccountTransactions) As Boolean
-        Dim at As clsATClass.clsAccountTransaction = ATs.ATs(ATs.ATList(Row))
+        Dim at As clsATClass.clsAccountTransaction = ATs(ATs.ATList(Row))
         Dim bFound As Boolean = False
 
         If Common.gSettings.ATOptCaseSensitive = False Then
@@ -648,7 +648,7 @@ Public Class dlgFindReplace
     ''' is compared, unless the mode is ALL.
     ''' </summary>
     Private Function CheckBIRow(ByVal Row As Integer, ByVal BIs As clsBIClass.clsBudgetItems) As Boolean
-        Dim bi As clsBIClass.clsBudgetItem = BIs.BIs(BIs.BIList(Row))
+        Dim bi As clsBIClass.clsBudgetItem = BIs(BIs.BIList(Row))
         Dim bFound As Boolean = False
         If Common.gSettings.BISearchMode <> Common.BIMODE.ALL AndAlso bi.Mode <> Common.gSettings.BISearchMode Then Return False
         If Common.gSettings.BIOptCaseSensitive = False Then
@@ -756,7 +756,7 @@ Public Class dlgFindReplace
                     Else
                         iRow += 1
                     End If
-                    If Not ATs.ATs(ATs.ATList(iRow)).Old Then Exit Do
+                    If Not ATs(ATs.ATList(iRow)).Old Then Exit Do
                     If iRow = StartRow Then Exit Do
                 Loop
             End If
@@ -805,14 +805,14 @@ Public Class dlgFindReplace
                 Select Case Me.mszFormType
                     Case "Budget"
                         For StartRow = 0 To BIs.Count - 1
-                            If Not BIs.BIs(BIs.BIList(StartRow)).Excluded Then
+                            If Not BIs(BIs.BIList(StartRow)).Excluded Then
                                 bFoundNotHidden = True
                                 Exit For
                             End If
                         Next
                     Case "Account", "SlaveAccount"
                         For StartRow = 0 To ATs.Count - 1
-                            If Not ATs.ATs(ATs.ATList(StartRow)).Old Then
+                            If Not ATs(ATs.ATList(StartRow)).Old Then
                                 bFoundNotHidden = True
                                 Exit For
                             End If
@@ -894,7 +894,7 @@ Public Class dlgFindReplace
     ''' field contains it.
     ''' </summary>
     Private Function ReplaceAT(ByVal FoundRow As Integer, ByVal ATs As clsATClass.clsAccountTransactions) As Boolean
-        Dim at As clsATClass.clsAccountTransaction = ATs.ATs(ATs.ATList(FoundRow))
+        Dim at As clsATClass.clsAccountTransaction = ATs(ATs.ATList(FoundRow))
         Dim bCaseSensitive As Boolean = Common.gSettings.ATOptCaseSensitive
         With at
             If Common.gSettings.ATOptDate Then
@@ -917,7 +917,7 @@ Public Class dlgFindReplace
     ''' Description, Amount, Variable Amount and Comments.
     ''' </summary>
     Private Function ReplaceBI(ByVal FoundRow As Integer, ByVal BIs As clsBIClass.clsBudgetItems) As Boolean
-        Dim bi As clsBIClass.clsBudgetItem = BIs.BIs(BIs.BIList(FoundRow))
+        Dim bi As clsBIClass.clsBudgetItem = BIs(BIs.BIList(FoundRow))
         Dim bCaseSensitive As Boolean = Common.gSettings.BIOptCaseSensitive
 
         With bi

@@ -47,7 +47,7 @@ Public Class dlgPickDate
                     chkNoDate.Checked = True
                 End If
                 szMonth = Month(Now)
-                szDay = Day(Now)
+                szDay = DateAndTime.Day(Now)
                 szYear = Year(Now)
             Else
                 If szYear = "" Then
@@ -71,7 +71,7 @@ Public Class dlgPickDate
                         chkNoDay.Checked = True
                         szDay = ""
                     Else
-                        szDay = Day(Now)
+                        szDay = DateAndTime.Day(Now)
                     End If
                 End If
                 If szMonth = "" Then
@@ -92,7 +92,7 @@ Public Class dlgPickDate
                 ' Bad input is reported and replaced by today instead of failing the caller.
                 Call Common.DisplayMessage(Nothing, "Initial value of date (" & Value & ") not valid", MsgBoxStyle.Information)
                 szMonth = Month(Now)
-                szDay = Day(Now)
+                szDay = DateAndTime.Day(Now)
                 szYear = Year(Now)
                 dtWork = Now.Date
             End Try

@@ -1670,7 +1670,7 @@ Public Class frmAccountChild : Implements IChildForm
     ''' <summary>
     ''' Returns the collection itself, not a copy.
     ''' </summary>
-    Public ReadOnly Property AccountTransactions() As clsATClass.clsAccountTransactions
+    Public ReadOnly Property AccountTransactions() As clsATClass.clsAccountTransactions Implements IChildForm.AccountTransactions
         Get
             Return ATs
         End Get

@@ -210,7 +210,7 @@ Partial Public Class frmBudgetChild
         End Try
     End Sub
 
-    Friend ReadOnly Property AccountTransactions() As clsATClass.clsAccountTransactions
+    Friend ReadOnly Property AccountTransactions() As clsATClass.clsAccountTransactions Implements IChildForm.AccountTransactions
         Get
             Return Nothing
         End Get

@@ -1,0 +1,45 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmAdobeViewer
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.AxAcroPDF1 = New AxAcroPDFLib.AxAcroPDF
+        Me.SuspendLayout()
+        '
+        'AxAcroPDF1
+        '
+        Me.AxAcroPDF1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.AxAcroPDF1.Name = "AxAcroPDF1"
+        Me.AxAcroPDF1.TabIndex = 0
+        '
+        'frmAdobeViewer
+        '
+        Me.ClientSize = New System.Drawing.Size(640, 480)
+        Me.Controls.Add(Me.AxAcroPDF1)
+        Me.Name = "frmAdobeViewer"
+        Me.Text = "Budget Planner User Manual"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents AxAcroPDF1 As AxAcroPDFLib.AxAcroPDF
+
+End Class
