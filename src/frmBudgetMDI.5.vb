@@ -375,13 +375,6 @@ Partial Public Class frmBudgetMDI
         ToolBarTimer.Start()
     End Sub
     Private Sub frmBudgetMDI_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        Dim iFirstQuote As Int32
-        Dim iSecondQuote As Int32
-        Dim icmdline As String
-
-        Dim iThirdQuote As Int32
-        Dim vFileName
-
         Dim cls As New ClsValidation
         
         'Check for Valid Install
@@ -405,6 +398,7 @@ Partial Public Class frmBudgetMDI
             End If
             Me.Close()
             Me.Dispose()
+            Return
         End Try
 
         ' The last account is reopened before the last budget. Each is opened only when its
@@ -421,17 +415,9 @@ Partial Public Class frmBudgetMDI
             End If
         End If
 
-        ' The command line is expected to be a quoted program path followed by a quoted file path.
-        ' The search starts at position 2, past the opening quote. Example: for "bp.exe"
-        ' "home.bud" the quotes fall at 8, 10 and 19, and Mid from 11 for 8 characters yields
-        ' home.bud. Without a second quote nothing is opened.
-        icmdline = Trim(CommandLine)
-        iFirstQuote = InStr(2, icmdline, """")
-        iSecondQuote = InStr(iFirstQuote + 1, icmdline, """")
-        If iSecondQuote > 0 Then
-            iThirdQuote = InStr(iSecondQuote + 1, icmdline, """")
-            vFileName = Mid(icmdline, iSecondQuote + 1, iThirdQuote - iSecondQuote - 1)
-            OpenFile(vFileName)
+        ' The first command-line argument, when there is one, names a file to open.
+        If My.Application.CommandLineArgs.Count > 0 Then
+            OpenFile(My.Application.CommandLineArgs(0))
         End If
         Status("")
     End Sub
