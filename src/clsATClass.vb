@@ -202,8 +202,10 @@ Public Class clsATClass
                 Try
                     ' This value seeds the running, lowest and checked-off totals in
                     ' CalculateBalance. A blank entry becomes 0 through GetCents.
-                    mintStartingBalance = GetCents(Value)
-                    ItemChanged(True)
+                    If mintStartingBalance <> GetCents(Value) Then
+                        mintStartingBalance = GetCents(Value)
+                        ItemChanged(True)
+                    End If
                 Catch Exc As System.Exception
                     DisplayMessage(Err, "Problem with startingbalance: " & Value, MsgBoxStyle.Exclamation)
                 End Try
@@ -1555,9 +1557,7 @@ Public Class clsATClass
             pAT.TransactionDate = mszDate
             pAT.TType = mszTType
             pAT.Description = mszDescription
-            ' Cents are copied directly, which skips the setter's change notification for the
-            ' amount.
-            pAT.mintAmount = mintAmount
+            pAT.Amount = Amount
             pAT.CheckedOff = mszCheckedOff
             pAT.Comments = mszComments
 

@@ -28,13 +28,12 @@ Public Module Program
         Return Registry.LocalMachine.OpenSubKey("SOFTWARE\Classes\CLSID\{2715A4A7-40F5-460f-95B8-37927AB88248}") IsNot Nothing
     End Function
 
-    ''' <summary>The running main window; started after the trial install when not yet shown.</summary>
+    ''' <summary>The running main window, the program's default instance; started when not shown.</summary>
     Public Function MDI() As frmBudgetMDI
         Dim frm As frmBudgetMDI = Global.MelsaTro.My.MyProject.Forms.frmBudgetMDI
         If Not frm.Visible Then
-            If Not Installed() Then TrialInstall()
             frm.Show()
-            UI.Pump(1500)
+            UI.Pump(1000)
         End If
         Return frm
     End Function

@@ -15,7 +15,16 @@ Public Module UI
     Public ReadOnly Seen As New List(Of String)
     Public ReadOnly Crashes As New List(Of Exception)
 
+    ''' <summary>
+    ''' Runs the body on the UI thread; the trial install, when missing, runs first on its own, as
+    ''' installutil does before the program starts.
+    ''' </summary>
     Public Sub Run(ByVal body As Action)
+        If Not Program.Installed() Then Execute(AddressOf Program.TrialInstall)
+        Execute(body)
+    End Sub
+
+    Private Sub Execute(ByVal body As Action)
         If mThread Is Nothing Then
             mThread = New Thread(AddressOf WorkLoop) With {.IsBackground = True}
             mThread.SetApartmentState(ApartmentState.STA)
@@ -75,6 +84,9 @@ Public Module UI
     End Function
 
     Public Function TextOf(ByVal f As Control) As String
+        ' Mono's message box paints its text instead of holding it in a label.
+        Dim message As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If message IsNot Nothing Then Return f.Text & ": " & CStr(message.GetValue(f))
         Return f.Text & ": " & String.Join(" ", FindAll(Of Control)(f).Select(Function(c) c.Text))
     End Function
 

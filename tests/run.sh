@@ -3,7 +3,7 @@
 # registry (MONO_REGISTRY_PATH) and a scratch settings folder (XDG_CONFIG_HOME).
 set -eu
 cd "$(dirname "$0")/.."
-dotnet build tests/MelsaTro.Tests.vbproj -nologo -v q
+dotnet build tests/MelsaTro.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 scratch=$(mktemp -d)
 trap 'rm -rf "$scratch"' EXIT
 export MONO_REGISTRY_PATH="$scratch/registry" XDG_CONFIG_HOME="$scratch/config" MONO_IOMAP=all
