@@ -18,7 +18,6 @@ Partial Public Class clsMRUList
 
         For Each tsi In mAddedItems
             Items.Remove(tsi)
-            tsi.Dispose()
         Next
         mAddedItems.Clear()
 

@@ -45,10 +45,10 @@ Public Class dlgOptions
   Private mBISortPreference As Integer
 
   ''' <summary>
-  ''' This one handler covers every plain check box. It only marks the dialog dirty, because
-  ''' SaveSettings reads these boxes' Checked values directly.
+  ''' This one handler covers every plain check box and the MRU maximum. It only marks the dialog
+  ''' dirty, because SaveSettings reads these controls' values directly.
   ''' </summary>
-  Private Sub chkDoubleClickBudgetItemToEditing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDoubleClickBudgetItemToEditing.CheckedChanged, chkTextboxBeep.CheckedChanged, chkPrintDisabledBIs.CheckedChanged, chkTrace.CheckedChanged, chkPrinterSetupSeparate.CheckedChanged, chkRestoreDefaultDirectory.CheckedChanged, chkRestoreLastAccount.CheckedChanged, chkRestoreLastBudget.CheckedChanged, chkLargeButtons.CheckedChanged
+  Private Sub chkDoubleClickBudgetItemToEditing_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDoubleClickBudgetItemToEditing.CheckedChanged, chkTextboxBeep.CheckedChanged, chkPrintDisabledBIs.CheckedChanged, chkTrace.CheckedChanged, chkPrinterSetupSeparate.CheckedChanged, chkRestoreDefaultDirectory.CheckedChanged, chkRestoreLastAccount.CheckedChanged, chkRestoreLastBudget.CheckedChanged, chkLargeButtons.CheckedChanged, nudMaxMRUs.ValueChanged
     MakeDirty()
   End Sub
 
@@ -57,8 +57,8 @@ Public Class dlgOptions
   ''' </summary>
   Private Sub chkShowDepositsFirst_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowDepositsFirst.CheckedChanged
     If chkShowDepositsFirst.Checked Then
-      mintAcntSortOptions = SORT_OPTIONS.FIRST
       chkShowDepositsLast.Checked = False
+      mintAcntSortOptions = SORT_OPTIONS.FIRST
     Else
       mintAcntSortOptions = SORT_OPTIONS.NONE
     End If
@@ -67,8 +67,8 @@ Public Class dlgOptions
 
   Private Sub chkShowDepositsLast_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowDepositsLast.CheckedChanged
     If chkShowDepositsLast.Checked Then
-      mintAcntSortOptions = SORT_OPTIONS.LAST
       chkShowDepositsFirst.Checked = False
+      mintAcntSortOptions = SORT_OPTIONS.LAST
     Else
       mintAcntSortOptions = SORT_OPTIONS.NONE
     End If

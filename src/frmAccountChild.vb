@@ -946,7 +946,8 @@ Public Class frmAccountChild : Implements IChildForm
     ''' </summary>
     Private Sub frmAccountChild_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim frmParent As frmBudgetMDI
-        frmParent = MdiParent
+        ' While the main window closes, Mono has already detached the children from it.
+        frmParent = If(MdiParent, frmBudgetMDI)
         If Common.gSettings.Trace Then
             Trace.WriteLine("frmAccountChild:FormClosing1 " & FormName & " CancelClose=" & frmParent.CancelFormClose & " IsDirty=" & IsDirty)
         End If

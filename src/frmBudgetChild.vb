@@ -2249,13 +2249,15 @@ Partial Public Class frmBudgetChild
                 sz = Nothing
                 sz.Height = ActualArea.Height
                 sz.Width = ActualArea.Width
-                TextBoundaries = e.Graphics.MeasureString(szText, e.InheritedRowStyle.Font, sz)
+                ' Mono leaves the row style's font empty; the grid's font stands in for it.
+                Dim RowFont As Font = If(e.InheritedRowStyle.Font, DGV.Font)
+                TextBoundaries = e.Graphics.MeasureString(szText, RowFont, sz)
 
                 'Compute font to use
                 If BIs.Item(BIs.BIList(e.RowIndex)).Mode = Common.BIMODE.DISABLED Then
-                    thisFont = e.InheritedRowStyle.Font
+                    thisFont = RowFont
                 Else
-                    thisFont = New Font(e.InheritedRowStyle.Font.Name, e.InheritedRowStyle.Font.Size + 1, FontStyle.Bold, e.InheritedRowStyle.Font.Unit)
+                    thisFont = New Font(RowFont.Name, RowFont.Size + 1, FontStyle.Bold, RowFont.Unit)
                 End If
 
                 'Fill in background and draw string

@@ -74,10 +74,7 @@ Partial Public Class frmBudgetMDI
             Status("")
         End Try
     End Sub
-    ''' <summary>
-    ''' Handled only by the toolbar button, unlike most commands, which also have a menu item.
-    ''' </summary>
-    Private Sub btnDeleteAbove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteAbove.Click
+    Private Sub btnDeleteAbove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDeleteAbove.Click, mnuDeleteAbove.Click
         If ActiveMdiChild Is Nothing Then Return
         Dim iResponse As MsgBoxResult
 
@@ -283,13 +280,13 @@ Partial Public Class frmBudgetMDI
                 'Reset CloseWithoutSaving
                 If TypeOf MdiChildren(iCount) Is IChildForm Then
                     ' Children that do not implement IChildForm are skipped. Each of the others
-                    ' gets CloseWithoutSaving cleared, and budget children recreate their account
-                    ' form.
+                    ' gets CloseWithoutSaving cleared, and budget children whose account form
+                    ' was closed recreate it.
                     Childform = MdiChildren(iCount)
                     Childform.CloseWithoutSaving = False
 
                     'Create account form if budget
-                    If Childform.FormType = "Budget" Then
+                    If Childform.FormType = "Budget" AndAlso Not MDIChildExists("SlaveAccount", "SlaveAccount" & Mid(Childform.FormName, Len("Budget") + 1)) Then
                         Childform.CreateAccountForm()
                     End If
                 End If
@@ -316,6 +313,7 @@ Partial Public Class frmBudgetMDI
         ' Settings are restored first because every step below reads gSettings, including the
         ' Trace switch.
         gSettings.Restore()
+        gAcntSortOptions = gSettings.AcntSortOptions
         If gSettings.Trace Then
             ' With tracing on, a new trace file in the user's application data folder replaces the
             ' previous one on each start. AutoFlush writes each line immediately.
@@ -466,7 +464,7 @@ Partial Public Class frmBudgetMDI
                            "Acrobat Reader must be installed to view the User Manual", MsgBoxStyle.Exclamation)
         End Try
     End Sub
-    Private Sub MoveDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveDown.Click
+    Private Sub MoveDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveDown.Click, mnuMoveDown.Click
         If ActiveMdiChild Is Nothing Then Return
         Status("Moving Down")
         Try
@@ -480,7 +478,7 @@ Partial Public Class frmBudgetMDI
             Status("")
         End Try
     End Sub
-    Private Sub MoveUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveUp.Click
+    Private Sub MoveUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMoveUp.Click, mnuMoveUp.Click
         If ActiveMdiChild Is Nothing Then Return
         Status("Moving Up")
         Try
@@ -507,9 +505,14 @@ Partial Public Class frmBudgetMDI
         pos = InStr(vFullName, " ")
         vFileName = Mid(vFullName, pos + 1)
 
-        ' Only a left click opens the file; other buttons just flash the status text.
+        ' A left click opens the file; a right click offers to remove it from the list.
         If e.Button = MouseButtons.Left Then
             OpenFile(vFileName)
+        ElseIf e.Button = MouseButtons.Right Then
+            mszMRUItemToDelete = vFileName
+            If MsgBox("Remove " & mszMRUItemToDelete & " from the recent files list?", MsgBoxStyle.YesNo, "Budget Planner") = MsgBoxResult.Yes Then
+                gMRUList.DeleteItem(mszMRUItemToDelete)
+            End If
         End If
 
         Status("")

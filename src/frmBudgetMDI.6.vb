@@ -307,7 +307,7 @@ Partial Public Class frmBudgetMDI
 
     End Sub
 
-    Private Sub mnuSortSelection_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mnuSortSelection_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSortSelection.Click
 
         If ActiveMdiChild Is Nothing Then Exit Sub
         Try

@@ -7,6 +7,8 @@ Imports Microsoft.Win32
 ''' (an empty key at its prompt), then the default instance of the main window.
 ''' </summary>
 Public Module Program
+    ''' <summary>The boxes shown while the main window started (the runner's arguments are its command line).</summary>
+    Public StartMessages As New List(Of String)
     Public ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "MelsaTroTests")
 
     Public Sub RunInstallerEvent(ByVal inst As Installer1, ByVal szEvent As String)
@@ -34,6 +36,8 @@ Public Module Program
         If Not frm.Visible Then
             frm.Show()
             UI.Pump(1000)
+            StartMessages = New List(Of String)(UI.Seen)
+            UI.Seen.Clear()
         End If
         Return frm
     End Function
