@@ -142,3 +142,70 @@ Public Class EndTests
                End Sub)
     End Sub
 End Class
+
+Public Class MainWindowJobTests
+
+    <Fact>
+    Public Sub OptionsKeepTheDepositOrderWhenSwitchedAndAChangedRecentFileMaximum()
+        UI.Run(Sub()
+                   Dim frm As frmBudgetMDI = Program.MDI()
+                   UI.Expect(Sub(f)
+                                 Dim dlg As dlgOptions = CType(f, dlgOptions)
+                                 dlg.chkShowDepositsFirst.Checked = True
+                                 dlg.chkShowDepositsLast.Checked = True
+                                 dlg.cmdApply.PerformClick()
+                                 dlg.nudMaxMRUs.Value = 4
+                                 Assert.True(dlg.cmdApply.Enabled)
+                                 dlg.cmdApply.PerformClick()
+                                 dlg.cmdClose.PerformClick()
+                             End Sub)
+                   frm.mnuOptions.PerformClick()
+                   Assert.Equal(Common.SORT_OPTIONS.LAST, Common.gAcntSortOptions)
+                   Assert.Equal(Common.SORT_OPTIONS.LAST, CType(Common.gSettings.AcntSortOptions, Common.SORT_OPTIONS))
+                   Assert.Equal(4, Common.gSettings.MaxMRUs)
+                   Assert.Equal(4, Common.gMRUList.MaxItems)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ARightClickOnARecentFileRemovesItFromTheList()
+        UI.Run(Sub()
+                   Dim frm As frmBudgetMDI = Program.MDI()
+                   Program.CloseChildren()
+                   Dim szKeep As String = Program.WriteFile("keep.acnt", "1.0" & vbTab & "1/31/2024" & vbTab & "1.00" & vbTab & ".00")
+                   Dim szDrop As String = Program.WriteFile("drop.acnt", "1.0" & vbTab & "1/31/2024" & vbTab & "2.00" & vbTab & ".00")
+                   MainWindowTests.OpenThroughDialog(szKeep)
+                   MainWindowTests.OpenThroughDialog(szDrop)
+                   Program.CloseChildren()
+                   UI.Press("Yes")
+                   frm.MRU0_Mouseup(frm.mnuMRU0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                   Assert.Contains(UI.Seen, Function(s) s.Contains("Remove " & szDrop))
+                   Assert.Equal("1 " & szKeep, frm.mnuMRU0.Text)
+                   Assert.DoesNotContain(szDrop, Common.gSettings.MRUs)
+                   Assert.Empty(frm.MdiChildren)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarButtonsRunTheirMenuCommands()
+        UI.Run(Sub()
+                   Dim frm As frmBudgetMDI = Program.MDI()
+                   Program.CloseChildren()
+                   frm.btnNewAccount.PerformClick()
+                   UI.Pump()
+                   Assert.Equal("Account", CType(frm.ActiveMdiChild, IChildForm).FormType)
+                   frm.btnClose.PerformClick()
+                   UI.Pump()
+                   Assert.Empty(frm.MdiChildren)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheFirstCommandLineArgumentIsOpenedAtTheStart()
+        UI.Run(Sub()
+                   Program.MDI()
+                   ' The runner's first argument is the test assembly: the start tried to open it.
+                   Assert.Contains(Program.StartMessages, Function(s) s.Contains("Cannot open file " & Environment.GetCommandLineArgs()(1)))
+               End Sub)
+    End Sub
+End Class

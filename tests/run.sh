@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Builds the program and its tests, then runs the tests under Mono and Xvfb with a scratch
-# registry (MONO_REGISTRY_PATH) and a scratch settings folder (XDG_CONFIG_HOME).
+# registry (MONO_REGISTRY_PATH) and a scratch settings folder (XDG_CONFIG_HOME). The runner is
+# copied beside the program so that the program's startup folder holds its help files.
 set -eu
 cd "$(dirname "$0")/.."
 dotnet build tests/MelsaTro.Tests.vbproj -nologo -v q -clp:ErrorsOnly
@@ -8,5 +9,6 @@ scratch=$(mktemp -d)
 trap 'rm -rf "$scratch"' EXIT
 export MONO_REGISTRY_PATH="$scratch/registry" XDG_CONFIG_HOME="$scratch/config" MONO_IOMAP=all
 mkdir -p "$MONO_REGISTRY_PATH" "$XDG_CONFIG_HOME"
-runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3 "${NUGET_PACKAGES:-/nonexistent}" -path '*tools/net48/xunit.console.exe' 2>/dev/null | head -1)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/MelsaTro.Tests.dll -parallel none -noappdomain "$@"
+out=tests/bin/Debug/net48
+cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* "$out/"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$out/xunit.console.exe" "$out/MelsaTro.Tests.dll" -parallel none -noappdomain "$@"
