@@ -2120,8 +2120,8 @@ Public Class frmAccountChild : Implements IChildForm
 
     End Sub
     ''' <summary>
-    ''' Replaces the collection with one read from mszFileName and returns the read's result. A form
-    ''' owned by a budget reads nothing.
+    ''' Replaces the collection with one read from mszFileName and returns the read's result, or False
+    ''' after showing its error. A form owned by a budget reads nothing.
     ''' </summary>
     Public Function ReadItems() As Boolean Implements IChildForm.ReadItems
         'reads the transactions for an item
@@ -2129,7 +2129,12 @@ Public Class frmAccountChild : Implements IChildForm
             Return False
         Else
             ATs = New clsATClass.clsAccountTransactions
-            Return ATs.ReadATs(mszFileName)
+            Try
+                Return ATs.ReadATs(mszFileName)
+            Catch
+                Common.DisplayMessage(Err, "Cannot read " & mszFileName, MsgBoxStyle.Critical)
+                Return False
+            End Try
         End If
     End Function
     Public Sub SaveAcctTransactions(ByVal mszFileName As String) Implements IChildForm.SaveAcctTransactions

@@ -1007,13 +1007,18 @@ Partial Public Class frmBudgetChild
     ''' <summary>
     ''' Replaces the list with a fresh one linked to the account form's transactions, and takes the
     ''' starting balance backup before reading the file. MyAccountForm must therefore already exist;
-    ''' the Load handler creates it. Returns what ReadBIs reports.
+    ''' the Load handler creates it. Returns what ReadBIs reports, or False after showing its error.
     ''' </summary>
     Public Function ReadItems() As Boolean Implements MelsaTro.IChildForm.ReadItems
         Me.BIs = New clsBIClass.clsBudgetItems
         BIs.ATs = MyAccountForm.AccountTransactions
         mszStartingBalanceBackup = Me.BIs.ATs.StartingBalance
-        Return Me.BIs.ReadBIs(Me.mszFileName)
+        Try
+            Return Me.BIs.ReadBIs(Me.mszFileName)
+        Catch
+            Common.DisplayMessage(Err, "Cannot read " & Me.mszFileName, MsgBoxStyle.Critical)
+            Return False
+        End Try
     End Function
 
     ''' <summary>
@@ -1121,13 +1126,14 @@ Partial Public Class frmBudgetChild
         NumSelections = mSelections.Count()
         If NumSelections < 2 Then Exit Sub
         'Select only rows to sort and sort them
+        mSelections.SortSelections(Common.SORT_ORDER.ROW)
         TempS = TempSelections.Add(-1)
-        mSelections.Item(1).Copy(TempS)
+        mSelections.SortedThings(1).Copy(TempS)
         For i = 2 To mSelections.Count()
             TempS = TempSelections.Add(-1)
-            mSelections(i).Copy(TempS)
-            If BIs.Item(mSelections(i).RowID).Mode <> Common.BIMODE.NORMAL Then
-                TempS.SortableDate = BIs.Item(mSelections(i - 1).RowID).StartDate
+            mSelections.SortedThings(i).Copy(TempS)
+            If BIs.Item(mSelections.SortedThings(i).RowID).Mode <> Common.BIMODE.NORMAL Then
+                TempS.SortableDate = BIs.Item(mSelections.SortedThings(i - 1).RowID).StartDate
             End If
         Next
         TempSelections.SortSelections(Common.SORT_ORDER.ROW)
@@ -1216,8 +1222,7 @@ Partial Public Class frmBudgetChild
 
         'Redraw the grid
         If BIs IsNot Nothing Then
-            ' An empty list only empties the grid and skips everything else, so the balance boxes
-            ' keep their last text.
+            ' An empty list only empties the grid; the period and the balances are shown either way.
             If BIs.Count() = 0 Then
                 DGV.Rows.Clear()
             Else
@@ -1298,28 +1303,6 @@ Partial Public Class frmBudgetChild
                     'do nothing
                 End Try
 
-                'Display the top and bottom dates on screen and calculate the totals
-                Me.cmdStartDate.Text = Me.BIs.StartDate
-                Me.cmdEndDate.Text = Me.BIs.EndDate
-
-                ' Transactions are regenerated on every redraw, so any edit, move or date change
-                ' shows up in the balances here. When TransactionsOK is False, all four boxes show
-                ' "??".
-                Me.BIs.GenerateTransactions()
-                If Me.BIs.TransactionsOK Then
-                    Me.BIs.ATs.CalculateBalance()
-                    Me.txtMinStartingBalance.Text = Me.BIs.ATs.MinStartingBalance
-                    Me.txtEndingBalance.Text = Me.BIs.ATs.EndingBalance
-                    Me.txtStartingBalance.Text = Me.BIs.ATs.StartingBalance
-                    Me.txtLowestBalance.Text = Me.BIs.ATs.LowestBalance
-
-                Else
-                    txtMinStartingBalance.Text = "??"
-                    txtEndingBalance.Text = "??"
-                    txtStartingBalance.Text = "??"
-                    txtLowestBalance.Text = "??"
-                End If
-
                 ' With 15 columns, HSB.Maximum is 14 and LargeChange is 7.
                 Me.HSB.Maximum = Me.DGV.Columns.Count - 1
                 Me.HSB.LargeChange = CInt(Me.HSB.Maximum / 2)
@@ -1334,6 +1317,28 @@ Partial Public Class frmBudgetChild
                 Else
                     Me.VSB.LargeChange = DGV.DisplayedRowCount(False)
                 End If
+            End If
+
+            'Display the top and bottom dates on screen and calculate the totals
+            Me.cmdStartDate.Text = Me.BIs.StartDate
+            Me.cmdEndDate.Text = Me.BIs.EndDate
+
+            ' Transactions are regenerated on every redraw, so any edit, move or date change
+            ' shows up in the balances here. When TransactionsOK is False, all four boxes show
+            ' "??".
+            Me.BIs.GenerateTransactions()
+            If Me.BIs.TransactionsOK Then
+                Me.BIs.ATs.CalculateBalance()
+                Me.txtMinStartingBalance.Text = Me.BIs.ATs.MinStartingBalance
+                Me.txtEndingBalance.Text = Me.BIs.ATs.EndingBalance
+                Me.txtStartingBalance.Text = Me.BIs.ATs.StartingBalance
+                Me.txtLowestBalance.Text = Me.BIs.ATs.LowestBalance
+
+            Else
+                txtMinStartingBalance.Text = "??"
+                txtEndingBalance.Text = "??"
+                txtStartingBalance.Text = "??"
+                txtLowestBalance.Text = "??"
             End If
         End If
 
@@ -1533,6 +1538,8 @@ Partial Public Class frmBudgetChild
 
         If Me.mSelections.Count() > 0 Then
             Me.mSelections.SortSelections(Common.SORT_ORDER.ROW)
+            ' Mono's CurrentCell setter clears the other selected rows, so it comes first.
+            Me.DGV.CurrentCell = Me.DGV.Rows(Me.BIs.Item(Me.mSelections.SortedThings(1).RowID).Row).Cells(0)
             For i = 1 To Me.mSelections.Count()
                 S = Me.mSelections.SortedThings(i)
                 Id = S.RowID
@@ -1540,7 +1547,6 @@ Partial Public Class frmBudgetChild
                 Me.mSelections.SortedThings(i).Row = j
                 Me.DGV.Rows(j).Selected = True
             Next
-            Me.DGV.CurrentCell = Me.DGV.Rows(Me.mSelections.SortedThings(1).Row).Cells(0)
         End If
     End Sub
 
@@ -2150,6 +2156,10 @@ Partial Public Class frmBudgetChild
         'Restore selections if there were any before losing focus
         If Me.mSavedSelections IsNot Nothing Then
             mSelections = mSavedSelections
+            ' Items deleted since the selection was parked are dropped from it.
+            For i As Integer = mSelections.Count() To 1 Step -1
+                If Not BIs.Exists(mSelections(i).RowID) Then mSelections.Remove(mSelections(i).ID)
+            Next
         End If
 
         If Me.mSelections.Count() > 0 Then
@@ -2325,10 +2335,11 @@ Partial Public Class frmBudgetChild
             End If
         Catch
             EO = Err()
-            Common.DisplayMessage(EO, "Error setting end date", MsgBoxStyle.Critical)
+            Common.DisplayMessage(EO, "Error setting start date", MsgBoxStyle.Critical)
         End Try
         dlg.Dispose()
         Common.Status("")
+        UpdateDisplay()
     End Sub
 
 #End Region
@@ -2353,12 +2364,14 @@ Partial Public Class frmBudgetChild
     End Sub
 
     ''' <summary>
-    ''' A value accepted by StartingBalance_Valid goes to the transaction list and to the backup;
-    ''' otherwise focus is sent back to the box.
+    ''' A value accepted by StartingBalance_Valid goes to the transaction list and to the backup, and
+    ''' a changed value marks the budget changed; otherwise focus is sent back to the box.
     ''' </summary>
     Private Sub txtStartingBalance_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStartingBalance.Validating
         If BIs.ATs.StartingBalance_Valid(txtStartingBalance.Text) Then
+            Dim szOldBalance As String = BIs.ATs.StartingBalance
             BIs.ATs.StartingBalance = txtStartingBalance.Text
+            If BIs.ATs.StartingBalance <> szOldBalance Then BIs.ItemChanged(True)
             Me.mszStartingBalanceBackup = Me.BIs.ATs.StartingBalance
         Else
             txtStartingBalance.Focus()
