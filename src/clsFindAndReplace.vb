@@ -278,7 +278,7 @@ Public Class clsFindAndReplace
                 bi = CType(colThings.Item(i), clsThing)
 
                 ' Sort by This
-                aSortArray(0, i - 1) = bi.This & Format(bi.ID, "00000000")
+                aSortArray(0, i - 1) = bi.This & Format(CInt(bi.ID), "00000000")
                 aSortArray(1, i - 1) = bi.ID
                 'Put in temp array and then sort
             Next i

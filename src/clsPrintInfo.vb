@@ -430,7 +430,7 @@ Public Class clsPrintInfo
                 ' The key is DescriptionLength followed by the formatted ID, compared as text, so
                 ' a DescriptionLength of "10" sorts before one of "9".
                 aszSort(0, x - 1) = clsThis.DescriptionLength _
-                    & Format(clsThis.ID, "00000000")
+                    & Format(CInt(clsThis.ID), "00000000")
                 ' Put the key into Col 1
                 aszSort(1, x - 1) = clsThis.ID
             Next

@@ -317,10 +317,10 @@ Public Class clsSelectionClass
                     Case SORT_ORDER.DATE_MMDDYYYY, SORT_ORDER.DATE_YYYYMMDD
                         ' The item ID is appended to the date key so items on the same date stay
                         ' distinct and keep creation order among themselves.
-                        aszTemp(0, intT - 1) = tmpSelection.SortableDate & Format(tmpSelection.ID, "00000000")
+                        aszTemp(0, intT - 1) = tmpSelection.SortableDate & Format(CInt(tmpSelection.ID), "00000000")
                         aszTemp(1, intT - 1) = tmpSelection.ID
                     Case SORT_ORDER.CATEGORY
-                        aszTemp(0, intT - 1) = tmpSelection.Category & Format(tmpSelection.ID, "00000000")
+                        aszTemp(0, intT - 1) = tmpSelection.Category & Format(CInt(tmpSelection.ID), "00000000")
                         aszTemp(1, intT - 1) = tmpSelection.ID
                     Case SORT_ORDER.ROW
                         ' Rows are padded to six digits so string comparison matches number order,

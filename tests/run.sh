@@ -7,7 +7,7 @@ cd "$(dirname "$0")/.."
 dotnet build tests/MelsaTro.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 scratch=$(mktemp -d)
 trap 'rm -rf "$scratch"' EXIT
-export MONO_REGISTRY_PATH="$scratch/registry" XDG_CONFIG_HOME="$scratch/config" MONO_IOMAP=all
+export FONTCONFIG_FILE="$PWD/fonts.conf" MONO_REGISTRY_PATH="$scratch/registry" XDG_CONFIG_HOME="$scratch/config" MONO_IOMAP=all
 mkdir -p "$MONO_REGISTRY_PATH" "$XDG_CONFIG_HOME"
 out=tests/bin/Debug/net48
 cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* "$out/"
