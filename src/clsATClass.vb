@@ -996,6 +996,8 @@ Public Class clsATClass
         Dim szLine As String = ""
         Dim szCents As String
         Dim szDollar As String
+        ' The digits of a negative amount are formatted without the sign, so -5 gives "-.05".
+        If intValue < 0 Then Return "-" & MakeCents(-intValue)
         szLine = CStr(intValue)
         intLen = Len(Trim(szLine))
         Select Case intLen
@@ -1619,10 +1621,12 @@ Public Class clsATClass
                     End If
                 End If
 
-                ' Checks year, then month, then day, and returns True at the first part where the
-                ' parent's value is larger.
+                ' Checks year, then month, then day; the first part that differs decides, and the
+                ' row is old when the parent's value is the larger.
                 If Val(intCOD_Year) > Val(intAT_Year) Then bIsOld = True : GoTo OldCheckEnd
+                If Val(intCOD_Year) < Val(intAT_Year) Then bIsOld = False : GoTo OldCheckEnd
                 If Val(intCOD_Mon) > Val(intAT_Mon) Then bIsOld = True : GoTo OldCheckEnd
+                If Val(intCOD_Mon) < Val(intAT_Mon) Then bIsOld = False : GoTo OldCheckEnd
                 If Val(intCOD_Day) > Val(intAT_Day) Then bIsOld = True : GoTo OldCheckEnd
 
                 bIsOld = False

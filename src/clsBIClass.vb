@@ -1451,6 +1451,8 @@ Public Class clsBIClass
         Dim Ret As String
         Dim MyString As String = CStr(intValue)
 
+        ' The digits of a negative amount are formatted without the sign, so -5 gives "-.05".
+        If intValue < 0 Then Return "-" & MakeCents(-intValue)
         i = Len(Trim(MyString))
         Select Case i
             Case 0

@@ -1139,9 +1139,9 @@ Public Class frmAccountChild : Implements IChildForm
             ' out, and code that touches them runs unchanged.
             Case "SlaveAccount"
                 mintTopHeight = 30
-                AddMyControls(txtStartingBalance, AnchorStyles.Top Or AnchorStyles.Left, New Point(279, 6), "txtStartingBalance", New Point(78, 19), "", "Set Starting Balance", HorizontalAlignment.Right, System.Drawing.ContentAlignment.MiddleLeft)
-                AddMyControls(txtEndingBalance, AnchorStyles.Top Or AnchorStyles.Left, New Point(279, 30), "txtEndingBalance", New Point(75, 15), "", "Ending Balance", HorizontalAlignment.Right, System.Drawing.ContentAlignment.MiddleLeft)
-                AddMyControls(txtLowestBalance, AnchorStyles.Top Or AnchorStyles.Left, New Point(465, 30), "txtLowestBalance", New Point(78, 15), "", "Lowest Balance", HorizontalAlignment.Right, System.Drawing.ContentAlignment.MiddleLeft)
+                AddMyControls(txtStartingBalance, AnchorStyles.Top Or AnchorStyles.Left, New Point(87, 6), "txtStartingBalance", New Point(78, 19), "", "Set Starting Balance", HorizontalAlignment.Right, System.Drawing.ContentAlignment.MiddleLeft)
+                AddMyControls(txtEndingBalance, AnchorStyles.Top Or AnchorStyles.Left, New Point(276, 8), "txtEndingBalance", New Point(75, 15), "", "Ending Balance", HorizontalAlignment.Right, System.Drawing.ContentAlignment.MiddleLeft)
+                AddMyControls(txtLowestBalance, AnchorStyles.Top Or AnchorStyles.Left, New Point(465, 8), "txtLowestBalance", New Point(78, 15), "", "Lowest Balance", HorizontalAlignment.Right, System.Drawing.ContentAlignment.MiddleLeft)
                 AddMyControls(lblSB, AnchorStyles.Top Or AnchorStyles.Left, New Point(0, 9), "lblSB", New Point(85, 13), "Starting Balance", "", System.Windows.Forms.HorizontalAlignment.Left, System.Drawing.ContentAlignment.MiddleLeft)
                 AddMyControls(lblEB, AnchorStyles.Top Or AnchorStyles.Left, New Point(192, 9), "lblEB", New Point(82, 13), "Ending Balance", "", System.Windows.Forms.HorizontalAlignment.Left, System.Drawing.ContentAlignment.MiddleLeft)
                 AddMyControls(lblLB, AnchorStyles.Top Or AnchorStyles.Left, New Point(379, 9), "lblLB", New Point(83, 13), "Lowest Balance", "", System.Windows.Forms.HorizontalAlignment.Left, System.Drawing.ContentAlignment.MiddleLeft)
@@ -2263,7 +2263,10 @@ Public Class frmAccountChild : Implements IChildForm
         UpdateDGVSelectionList()
         mbUpdatingDisplay = True
         If ATs.Count = 0 Then
+            ' The header values and scroll ranges below are refreshed for an empty list too.
             DGV.Rows.Clear()
+            mVisibleRows.RemoveAll()
+            mbUpdatingDisplay = False
         Else
             intFirstColumn = DGV.FirstDisplayedScrollingColumnIndex()
             If intFirstColumn < 0 Then
@@ -2407,41 +2410,41 @@ Public Class frmAccountChild : Implements IChildForm
                     column.Width = intColumnWidth
                 End If
             Next
-            ' An empty checkoff date or starting balance is shown pink.
-            cmdCheckoffDate.Text = ATs.CheckedOffDate
-            If cmdCheckoffDate.Text = "" Then
-                cmdCheckoffDate.BackColor = InvalidTextBox
-            Else
-                cmdCheckoffDate.BackColor = EnabledTextbox
-            End If
-
-            txtStartingBalance.Text = ATs.StartingBalance
-            If txtStartingBalance.Text = "" Then
-                txtStartingBalance.BackColor = InvalidTextBox
-            Else
-                txtStartingBalance.BackColor = EnabledTextbox
-            End If
-
-            txtEndingBalance.Text = ATs.EndingBalance
-            txtCheckoffBalance.Text = ATs.CheckedOffBalance
-            txtLowestBalance.Text = ATs.LowestBalance
-            ' HSB ranges over column indexes. VSB ranges over visible-row indexes 1..Count, or
-            ' 0..0 when none are visible, with a large change of one screenful.
-            HSB.Maximum = DGV.Columns.Count - 1
-            HSB.LargeChange = CInt(HSB.Maximum / 2)
-            If mVisibleRows.Count > 0 Then
-                VSB.Minimum = 1
-                VSB.Maximum = mVisibleRows.Count
-                VSB.Value = Index
-            Else
-                VSB.Minimum = 0
-                VSB.Maximum = 0
-                VSB.Value = 0
-            End If
-            VSB.LargeChange = DGV.DisplayedRowCount(False)
-            HSB.Value = intFirstColumn
 
         End If
+        ' An empty checkoff date or starting balance is shown pink.
+        cmdCheckoffDate.Text = ATs.CheckedOffDate
+        If cmdCheckoffDate.Text = "" Then
+            cmdCheckoffDate.BackColor = InvalidTextBox
+        Else
+            cmdCheckoffDate.BackColor = EnabledTextbox
+        End If
+
+        txtStartingBalance.Text = ATs.StartingBalance
+        If txtStartingBalance.Text = "" Then
+            txtStartingBalance.BackColor = InvalidTextBox
+        Else
+            txtStartingBalance.BackColor = EnabledTextbox
+        End If
+
+        txtEndingBalance.Text = ATs.EndingBalance
+        txtCheckoffBalance.Text = ATs.CheckedOffBalance
+        txtLowestBalance.Text = ATs.LowestBalance
+        ' HSB ranges over column indexes. VSB ranges over visible-row indexes 1..Count, or
+        ' 0..0 when none are visible, with a large change of one screenful.
+        HSB.Maximum = DGV.Columns.Count - 1
+        HSB.LargeChange = CInt(HSB.Maximum / 2)
+        If mVisibleRows.Count > 0 Then
+            VSB.Minimum = 1
+            VSB.Maximum = mVisibleRows.Count
+            VSB.Value = Index
+        Else
+            VSB.Minimum = 0
+            VSB.Maximum = 0
+            VSB.Value = 0
+        End If
+        VSB.LargeChange = DGV.DisplayedRowCount(False)
+        HSB.Value = intFirstColumn
     End Sub
 
 #End Region
