@@ -555,13 +555,13 @@ Public Class clsBIClass
                     Case "L"
                         LastWeekOfMonth = True
                     Case Else
-                        ' V followed by a week number, such as V2, enables the second amount for
+                        ' V followed by a week number, such as V2, or by L for the last week, enables the second amount for
                         ' that week. The amount itself is taken from the seventh field, where
                         ' WriteCSVLine10 places it after a tab.
                         If Left(Trim(szExtra), 1) = "V" Then
                             ' set variable week of month and amount
                             VariableAmount = True
-                            WeekOfMonth = CStr(Val(Mid(Trim(szExtra), 2)))
+                            WeekOfMonth = If(Mid(Trim(szExtra), 2) = "L", "L", CStr(Val(Mid(Trim(szExtra), 2))))
                             Amount2 = Strings(6)
                         ElseIf IsNumeric(szExtra) Then
                             Offset = CInt(szExtra)
@@ -1288,8 +1288,9 @@ Public Class clsBIClass
             If BI.VariableAmount Then
                 intWeekOfMonth = CInt(Int((dThis.Day - 1) / 7) + 1)
                 intMonth = dThis.Month
-                ' WeekOfMonth is text, so this comparison relies on VB converting it to a number.
-                If BI.WeekOfMonth = intWeekOfMonth Then
+                ' WeekOfMonth is a week number as text, or "L" for the last such weekday of the
+                ' month, the one a week before the next month.
+                If BI.WeekOfMonth = CStr(intWeekOfMonth) Or (BI.WeekOfMonth = "L" And dThis.AddDays(7).Month <> intMonth) Then
                     Return BI.Amount2
                 ElseIf BI.LastWeekOfMonth Then
                     If dThis.AddDays(7).Month <> intMonth Then

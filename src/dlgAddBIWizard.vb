@@ -105,14 +105,14 @@ Public Class dlgAddBIWizard
     ''' <summary>
     ''' Rebuilds the category list from scratch: refreshes the parent display, clears Categories,
     ''' collects every item in category mode, sorts them and fills the list box in sorted order.
-    ''' Items are indexed from 1 to Count.
+    ''' Items are taken in the order the budget shows them.
     ''' </summary>
     Private Sub GetCategories()
         BF.UpdateDisplay()
         Categories.RemoveAll()
         'First, Get List of Categories
         For I As Integer = 1 To BIs.Count
-            Dim tempBI As clsBudgetItem = BIs.Item(I)           'Get the BI
+            Dim tempBI As clsBudgetItem = BIs.Item(BIs.BIList(I - 1))   'Get the BI
             ' Categories keep their name in the item's Comments field rather than in Description.
             If tempBI.Mode = BIMODE.CATEGORY Then               'Category is saved in BudgetItem.Comments
                 ' The entry is keyed by the item's row, so GetRow and the delete handler can turn
@@ -222,9 +222,9 @@ Public Class dlgAddBIWizard
         '=================================================================================
         'Fill the Frequency Multiplier Combo Box
         cboMultiplier.Items.Clear()
-        ' Multiplier choices are the strings 1 to 52; the item's multiplier is selected by
-        ' matching its string form.
-        For I = 1 To 52
+        ' Multiplier choices are the strings 1 to 24, the range the item keeps; the item's
+        ' multiplier is selected by matching its string form.
+        For I = 1 To 24
             cboMultiplier.Items.Add(Format(I, ""))
         Next
         cboMultiplier.SelectedItem = BI.FreqMultiplier.ToString

@@ -371,7 +371,11 @@ Public Class frmAccountChild : Implements IChildForm
                 If intRow >= ATs.Count Then
                     intRow = ATs.Count - 1
                 End If
+                ' Mono deselects the rows one at a time; the grid still shows the deleted rows, so
+                ' their selection events must not read the list.
+                mbRestoringSelections = True
                 DGV.ClearSelection()
+                mbRestoringSelections = False
                 DGV.Refresh()
                 If intRow >= 0 Then
                     DGV.Rows(intRow).Selected = True

@@ -92,6 +92,7 @@ Public Class AccountTests
                    MDI.mnuDeleteItem.PerformClick()
                    UI.Pump()
                    Assert.Equal(0, account.DGV.Rows.Count)
+                   Assert.DoesNotContain(UI.Seen, Function(s) s.Contains("Problem"))
                    Assert.Equal("1000.00", account.txtEndingBalance.Text)
                    Assert.Equal("1000.00", account.txtLowestBalance.Text)
                    Program.CloseChildren()

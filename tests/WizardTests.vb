@@ -1,0 +1,106 @@
+Public Class WizardTests
+    Private Shared ReadOnly Property MDI As frmBudgetMDI
+        Get
+            Return Program.MDI()
+        End Get
+    End Property
+
+    ''' <summary>Types into a wizard box and leaves it, as a user would.</summary>
+    Private Shared Sub Type(ByVal box As TextBox, ByVal szText As String, ByVal wizard As dlgAddBIWizard)
+        box.Focus()
+        box.Text = szText
+        wizard.cmdNext.Focus()
+    End Sub
+
+    Private Shared Function Categories(ByVal budget As frmBudgetChild) As String
+        Return String.Join(",", budget.BudgetItems.BIList.Select(Function(id) budget.BudgetItems.Item(CStr(id))).Select(Function(b) If(b.Mode = Common.BIMODE.CATEGORY, "#" & b.Comments, b.Description)))
+    End Function
+
+    <Fact>
+    Public Sub TheWizardsMakeABudgetAndPutALastWeekVariableItemInTheChosenCategory()
+        UI.Run(Sub()
+                   Program.CloseChildren()
+                   UI.Expect(Sub(f)
+                                 Dim dlg As dlgNewBudgetWizard = CType(f, dlgNewBudgetWizard)
+                                 dlg.chkDeposits.Checked = True
+                                 dlg.chkRents.Checked = True
+                                 dlg.chkUtilities.Checked = True
+                                 dlg.optSaveLater.PerformClick()
+                                 dlg.cmdCreateBudget.PerformClick()
+                             End Sub)
+                   MDI.mnuNewBudgetWizard.PerformClick()
+                   UI.Pump()
+                   Dim budget As frmBudgetChild = MDI.MdiChildren.OfType(Of frmBudgetChild)().Single()
+                   Assert.Equal("#Deposits,#Rents,#Utilities", Categories(budget))
+                   Dim wizard As dlgAddBIWizard = Application.OpenForms.OfType(Of dlgAddBIWizard)().Single()
+                   ' a category inserted above the second one
+                   wizard.lstCategories.SelectedItem = "Deposits"
+                   wizard.txtCategory.Text = "Housing"
+                   wizard.btnAddCategory.PerformClick()
+                   Assert.Equal("#Deposits,#Housing,#Rents,#Utilities", Categories(budget))
+                   Assert.Equal(Enumerable.Range(1, 24).Select(Function(i) CStr(i)), wizard.cboMultiplier.Items.Cast(Of String)())
+                   ' the item, under the new second category
+                   wizard.lstCategories.SelectedItem = "Housing"
+                   wizard.TC.SelectedTab = wizard.tpDescription
+                   Type(wizard.txtDescription, "Groceries", wizard)
+                   wizard.TC.SelectedTab = wizard.tpFrequency
+                   wizard.optWeekly.Checked = True
+                   wizard.TC.SelectedTab = wizard.tpAmount
+                   Type(wizard.txtAmount, "100.00", wizard)
+                   wizard.chkVariableAmount.Checked = True
+                   wizard.optLastWeek.Checked = True
+                   Type(wizard.txtAmount2, "250.00", wizard)
+                   wizard.TC.SelectedTab = wizard.tpFinish
+                   wizard.OK_Button.PerformClick()
+                   UI.Pump()
+                   Assert.Equal("#Deposits,#Housing,Groceries,#Rents,#Utilities", Categories(budget))
+                   Dim item As clsBIClass.clsBudgetItem = budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(2)))
+                   Assert.Equal("L", item.WeekOfMonth)
+                   ' each generated amount is 250.00 exactly when a week later is in the next month
+                   UI.Expect(Sub(dlg)
+                                 CType(dlg, dlgPickDate).PickedDate = Today.AddMonths(6).ToString("M/d/yyyy")
+                                 UI.Click(dlg, "OK")
+                             End Sub)
+                   budget.cmdEndDate.PerformClick()
+                   UI.Pump()
+                   Dim ATs As clsATClass.clsAccountTransactions = BudgetTests.Slave(budget).AccountTransactions
+                   Assert.True(ATs.Count > 4)
+                   For i As Integer = 1 To ATs.Count
+                       Dim d As Date = CDate(ATs(i).TransactionDate)
+                       Assert.Equal(If(d.AddDays(7).Month <> d.Month, "250.00", "100.00"), ATs(i).Amount)
+                   Next
+                   wizard.cmdExit.PerformClick()
+                   ' saved and opened again, the item keeps its last-week amount
+                   Dim szFile As String = Path.Combine(Program.Work, "wizard.bud")
+                   File.Delete(szFile)
+                   BudgetJobTests.SaveAsDialog(szFile)
+                   MDI.mnuSaveAs.PerformClick()
+                   Program.CloseChildren()
+                   MainWindowTests.OpenThroughDialog(szFile)
+                   budget = MDI.MdiChildren.OfType(Of frmBudgetChild)().Single()
+                   Assert.Equal("L", budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(2))).WeekOfMonth)
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditBudgetItemRefusesANonNumericAmount()
+        UI.Run(Sub()
+                   Dim budget As frmBudgetChild = BudgetTests.OpenBudget("edit.bud", BudgetTests.SampleLines)
+                   BudgetTests.SelectRows(budget.DGV, 3)
+                   UI.Expect(Sub(f)
+                                 Dim dlg As dlgEditBudgetItem = CType(f, dlgEditBudgetItem)
+                                 dlg.txtAmount.Focus()
+                                 dlg.txtAmount.Text = "abc"
+                                 dlg.OK_Button.Focus()
+                                 UI.Pump(300)
+                                 dlg.Cancel_Button.PerformClick()
+                             End Sub)
+                   MDI.mnuEdit.PerformClick()
+                   UI.Pump()
+                   Assert.Single(UI.Seen, Function(s) s.Contains("Error calculating Amount"))
+                   Assert.Equal("900.00", budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(3))).Amount)
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
+End Class
