@@ -828,9 +828,8 @@ Public Class dlgFindReplace
     End Sub
     ''' <summary>
     ''' Each call does one step. If the selected row (or the computed start row) holds a match, one
-    ''' occurrence is replaced there and the search then looks again from that same row, so further
-    ''' occurrences in it are handled by later calls. If the first match is in another row, that row
-    ''' is only selected. Returns True whenever a matching row was found.
+    ''' occurrence is replaced there and the next matching row is selected. If the first match is in
+    ''' another row, that row is only selected. Returns True whenever a matching row was found.
     ''' </summary>
     Private Function Replace(Optional ByVal ReplaceAllFlag As Boolean = False) As Boolean
         Dim ATs As clsATClass.clsAccountTransactions = Nothing
@@ -865,12 +864,11 @@ Public Class dlgFindReplace
             If iRow = iStartRow Then
                 Select Case Me.mszFormType
                     Case "Budget"
-                        ' After a successful replace, the search is repeated with the start row
-                        ' included. The selection stays on that row while it still matches, and
-                        ' otherwise moves on to the next matching row.
-                        If ReplaceBI(iStartRow, BIs) Then iRow = FindBIText(iStartRow, True, BIs)
+                        ' After a successful replace, the selection moves on to the next matching
+                        ' row, so a replacement that contains the search term is not replaced again.
+                        If ReplaceBI(iStartRow, BIs) Then iRow = FindBIText(iStartRow, False, BIs)
                     Case "Account", "SlaveAccount"
-                        If ReplaceAT(iRow, ATs) Then iRow = FindATText(iStartRow, True, ATs)
+                        If ReplaceAT(iRow, ATs) Then iRow = FindATText(iStartRow, False, ATs)
                 End Select
             End If
             mMDIChild.SelectedRow = iRow
@@ -880,12 +878,18 @@ Public Class dlgFindReplace
         End If
     End Function
     ''' <summary>
-    ''' Calls Replace until it returns False, which happens only when no row matches the search
-    ''' term. Each pass either replaces one occurrence in the selected row or moves the selection to
-    ''' the next match.
+    ''' Makes one pass over the rows: with nothing selected the first match is found, then Replace
+    ''' replaces in the selected row and moves to the next match until the selection comes back to
+    ''' a row it has already started from, or no row matches.
     ''' </summary>
     Public Sub ReplaceAll()
-        Do While Replace(True) = True
+        Dim colStartRows As New List(Of Integer)
+        RaiseEvent GetActiveMDIChild()
+        If mMDIChild Is Nothing Then Exit Sub
+        If mMDIChild.SelectedRow = -1 Then Find()
+        Do Until colStartRows.Contains(mMDIChild.SelectedRow)
+            colStartRows.Add(mMDIChild.SelectedRow)
+            If Not Replace(True) Then Exit Do
         Loop
     End Sub
     ''' <summary>

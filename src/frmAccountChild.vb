@@ -2185,7 +2185,7 @@ Public Class frmAccountChild : Implements IChildForm
 
     End Function
     ''' <summary>
-    ''' The getter returns the first listed row, or −1 when nothing is selected. The setter ignores
+    ''' The getter returns the first listed row, or the parked one, or −1 when nothing is selected. The setter ignores
     ''' out-of-range rows and scrolls only when the row lies outside the displayed block. It then
     ''' selects the row, moves the resulting list into mSavedSelections and leaves mSelections
     ''' empty.
@@ -2194,6 +2194,9 @@ Public Class frmAccountChild : Implements IChildForm
         Get
             If mSelections.Count > 0 Then
                 Return mSelections(1).Row
+            ElseIf mSavedSelections IsNot Nothing AndAlso mSavedSelections.Count > 0 Then
+                ' The setter parks its selection until the grid has the focus again.
+                Return mSavedSelections(1).Row
             Else
                 Return -1
             End If
@@ -2207,7 +2210,8 @@ Public Class frmAccountChild : Implements IChildForm
                 intCount = DGV.DisplayedRowCount(False)
                 DGV.ClearSelection()
                 If value < intTopRow Or value > intTopRow + intCount Then
-                    VSB.Value = value
+                    ' The scroll bar runs over the visible rows, not the grid's rows.
+                    VSB.Value = mVisibleRows.FindRow(value)
                     DGV.FirstDisplayedScrollingRowIndex = value
                 End If
                 DGV.Rows(value).Selected = True

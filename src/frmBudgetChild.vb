@@ -1078,8 +1078,8 @@ Partial Public Class frmBudgetChild
     End Function
 
     ''' <summary>
-    ''' The getter gives the first selection's row, or -1 with none. The setter ignores values
-    ''' outside the grid, scrolls only when the row lies outside the visible span, and selects that
+    ''' The getter gives the first selection's row, or the parked selection's, or -1 with none. The
+    ''' setter ignores values outside the grid, scrolls only when the row lies outside the visible span, and selects that
     ''' one row. It then parks the selection in mSavedSelections with a fresh mSelections, the same
     ''' state DGV_LostFocus leaves, so DGV_GotFocus restores it.
     ''' </summary>
@@ -1087,6 +1087,9 @@ Partial Public Class frmBudgetChild
         Get
             If Me.mSelections.Count() > 0 Then
                 Return Me.mSelections.Item(1).Row
+            ElseIf Me.mSavedSelections IsNot Nothing AndAlso Me.mSavedSelections.Count() > 0 Then
+                ' The setter parks its selection until the grid has the focus again.
+                Return Me.mSavedSelections.Item(1).Row
             Else
                 Return -1
             End If
