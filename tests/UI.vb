@@ -12,6 +12,7 @@ Public Module UI
     Private mThread As Thread
     Private ReadOnly mHandlers As New Queue(Of Action(Of Form))
     Private mHandled As Form
+    Private mSeenOnce As Form
     Public ReadOnly Seen As New List(Of String)
     Public ReadOnly Crashes As New List(Of Exception)
 
@@ -96,6 +97,11 @@ Public Module UI
             If f.Modal AndAlso f.Visible AndAlso f IsNot mHandled Then modal = f
         Next
         If modal Is Nothing Then Exit Sub
+        ' A box is answered on the tick after it first shows, once its own Shown work is done.
+        If modal IsNot mSeenOnce Then
+            mSeenOnce = modal
+            Exit Sub
+        End If
         mHandled = modal
         Seen.Add(TextOf(modal))
         If mHandlers.Count > 0 Then
