@@ -555,9 +555,9 @@ Public Class clsBIClass
                     Case "L"
                         LastWeekOfMonth = True
                     Case Else
-                        ' V followed by a week number, such as V2, or by L for the last week, enables the second amount for
-                        ' that week. The amount itself is taken from the seventh field, where
-                        ' WriteCSVLine10 places it after a tab.
+                        ' V followed by a week number, such as V2, or by L for the last week,
+                        ' enables the second amount for that week. The amount itself is taken from
+                        ' the seventh field, where WriteCSVLine10 places it after a tab.
                         If Left(Trim(szExtra), 1) = "V" Then
                             ' set variable week of month and amount
                             VariableAmount = True

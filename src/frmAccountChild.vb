@@ -2185,10 +2185,10 @@ Public Class frmAccountChild : Implements IChildForm
 
     End Function
     ''' <summary>
-    ''' The getter returns the first listed row, or the parked one, or −1 when nothing is selected. The setter ignores
-    ''' out-of-range rows and scrolls only when the row lies outside the displayed block. It then
-    ''' selects the row, moves the resulting list into mSavedSelections and leaves mSelections
-    ''' empty.
+    ''' The getter returns the first listed row, or the parked one, or −1 when nothing is selected.
+    ''' The setter ignores out-of-range rows and scrolls only when the row lies outside the displayed
+    ''' block. It then selects the row, moves the resulting list into mSavedSelections and leaves
+    ''' mSelections empty.
     ''' </summary>
     Public Property SelectedRow() As Integer Implements IChildForm.SelectedRow
         Get

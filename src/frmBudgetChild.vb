@@ -1079,9 +1079,9 @@ Partial Public Class frmBudgetChild
 
     ''' <summary>
     ''' The getter gives the first selection's row, or the parked selection's, or -1 with none. The
-    ''' setter ignores values outside the grid, scrolls only when the row lies outside the visible span, and selects that
-    ''' one row. It then parks the selection in mSavedSelections with a fresh mSelections, the same
-    ''' state DGV_LostFocus leaves, so DGV_GotFocus restores it.
+    ''' setter ignores values outside the grid, scrolls only when the row lies outside the visible
+    ''' span, and selects that one row. It then parks the selection in mSavedSelections with a fresh
+    ''' mSelections, the same state DGV_LostFocus leaves, so DGV_GotFocus restores it.
     ''' </summary>
     Public Property SelectedRow() As Integer Implements MelsaTro.IChildForm.SelectedRow
         Get

@@ -384,7 +384,7 @@ Partial Public Class frmBudgetMDI
 
         Try
             ' Errors from this check are shown, traced with the error number and description, and
-            ' the main form is closed and disposed.
+            ' the main form is closed and disposed; nothing more runs.
             cls.ValidateInstall(False)
             If gSettings.Trace Then
                 WriteLine("Validated OK")
