@@ -22,13 +22,6 @@ Public Class AccountTests
         Return String.Join(",", account.DGV.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Visible OrElse Not bVisibleOnly).Select(Function(r) CStr(r.Cells(intColumn).Value)))
     End Function
 
-    ''' <summary>Types into an edit box of the selected transaction and leaves it, as a user would.</summary>
-    Public Shared Sub Type(ByVal box As TextBox, ByVal szText As String, ByVal account As frmAccountChild)
-        box.Focus()
-        box.Text = szText
-        account.cmdOK.Focus()
-    End Sub
-
     <Fact>
     Public Sub TheSampleAccountOpensWithRunningBalancesFromTabAndCommaLines()
         UI.Run(Sub()
@@ -70,7 +63,7 @@ Public Class AccountTests
                    Assert.DoesNotContain(UI.Seen, Function(s) s.Contains("Save"))
                    account = OpenAccount("dirty.acnt", SampleLines)
                    BudgetTests.SelectRows(account.DGV, 1)
-                   Type(account.txtAmount, "950.00", account)
+                   UI.Type(account.txtAmount, "950.00", account.cmdOK)
                    account.cmdOK.PerformClick()
                    UI.Pump()
                    Assert.Equal("1500.00,950.00,10.00,85.40", Column(account, 3))
@@ -131,8 +124,8 @@ Public Class AccountTests
                    Dim account As frmAccountChild = OpenAccount("cents.acnt", SampleLines(0))
                    MDI.mnuAdd.PerformClick()
                    UI.Pump()
-                   Type(account.txtDescription, "Fee refund", account)
-                   Type(account.txtAmount, "-.05", account)
+                   UI.Type(account.txtDescription, "Fee refund", account.cmdOK)
+                   UI.Type(account.txtAmount, "-.05", account.cmdOK)
                    account.cmdOK.PerformClick()
                    UI.Pump()
                    Assert.Equal("-.05", Column(account, 3))

@@ -75,6 +75,13 @@ Public Module UI
         b.PerformClick()
     End Sub
 
+    ''' <summary>Types into a box and leaves it for another control, as a user would.</summary>
+    Public Sub Type(ByVal box As TextBox, ByVal szText As String, ByVal leaveTo As Control)
+        box.Focus()
+        box.Text = szText
+        leaveTo.Focus()
+    End Sub
+
     Public Function FindAll(Of T As Control)(ByVal parent As Control) As List(Of T)
         Dim found As New List(Of T)
         For Each c As Control In parent.Controls

@@ -5,13 +5,6 @@ Public Class WizardTests
         End Get
     End Property
 
-    ''' <summary>Types into a wizard box and leaves it, as a user would.</summary>
-    Private Shared Sub Type(ByVal box As TextBox, ByVal szText As String, ByVal wizard As dlgAddBIWizard)
-        box.Focus()
-        box.Text = szText
-        wizard.cmdNext.Focus()
-    End Sub
-
     Private Shared Function Categories(ByVal budget As frmBudgetChild) As String
         Return String.Join(",", budget.BudgetItems.BIList.Select(Function(id) budget.BudgetItems.Item(CStr(id))).Select(Function(b) If(b.Mode = Common.BIMODE.CATEGORY, "#" & b.Comments, b.Description)))
     End Function
@@ -42,14 +35,14 @@ Public Class WizardTests
                    ' the item, under the new second category
                    wizard.lstCategories.SelectedItem = "Housing"
                    wizard.TC.SelectedTab = wizard.tpDescription
-                   Type(wizard.txtDescription, "Groceries", wizard)
+                   UI.Type(wizard.txtDescription, "Groceries", wizard.cmdNext)
                    wizard.TC.SelectedTab = wizard.tpFrequency
                    wizard.optWeekly.Checked = True
                    wizard.TC.SelectedTab = wizard.tpAmount
-                   Type(wizard.txtAmount, "100.00", wizard)
+                   UI.Type(wizard.txtAmount, "100.00", wizard.cmdNext)
                    wizard.chkVariableAmount.Checked = True
                    wizard.optLastWeek.Checked = True
-                   Type(wizard.txtAmount2, "250.00", wizard)
+                   UI.Type(wizard.txtAmount2, "250.00", wizard.cmdNext)
                    wizard.TC.SelectedTab = wizard.tpFinish
                    wizard.OK_Button.PerformClick()
                    UI.Pump()
