@@ -127,7 +127,7 @@ Public Class clsATClass
             ' ******************************************************************************
             ' Description: Get/Set the date to use for checked-off transactions
             ' Preconditions:  None
-            ' Postconditions:  None
+            ' Postconditions:  A changed date marks the list changed
             ' Parameters: Date in proper format, e.g. Value = 1/5/2014
             ' Notes:  The date is Not validated here; check before setting this
             ' Modification History:
@@ -137,7 +137,10 @@ Public Class clsATClass
                 Return mszCheckedOffDate
             End Get
             Set(Value As String)
-                mszCheckedOffDate = Value
+                If mszCheckedOffDate <> Value Then
+                    mszCheckedOffDate = Value
+                    ItemChanged()
+                End If
             End Set
         End Property
 

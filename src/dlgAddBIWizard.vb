@@ -40,9 +40,9 @@ Public Class dlgAddBIWizard
     ''' </summary>
     Dim Categories As New clsSelections
     ''' <summary>
-    ''' Set when an amount fails in its setter and a message was shown, so the next Enter or
-    ''' LostFocus on an amount box skips one recheck and clears the flag instead of repeating the
-    ''' message.
+    ''' Set while the message for an amount that failed in its setter is shown, so an Enter or
+    ''' LostFocus on an amount box that the message box causes skips the recheck and clears the
+    ''' flag instead of repeating the message.
     ''' </summary>
     Dim mBErrorMessageDisplayed As Boolean = False
     ''' <summary>
@@ -57,8 +57,8 @@ Public Class dlgAddBIWizard
     Dim mszSelectedCategory As String
 
     ''' <summary>
-    ''' Parses txtAmount through the BI.Amount setter; if that throws, it reports the error, sets
-    ''' the error flag and, when bGrabFocus is True, puts focus back in the box. On success it
+    ''' Parses txtAmount through the BI.Amount setter; if that throws, it reports the error with
+    ''' the error flag raised and, when bGrabFocus is True, puts focus back in the box. On success it
     ''' writes BI.Amount back into the box with the guard raised, so the box shows the item's own
     ''' form of the value, and copies it to the preview.
     ''' </summary>
@@ -69,8 +69,9 @@ Public Class dlgAddBIWizard
         Try
             BI.Amount = txtAmount.Text
         Catch
-            DisplayMessage(Err, "Error calculating Amount", MsgBoxStyle.Exclamation)
             mBErrorMessageDisplayed = True
+            DisplayMessage(Err, "Error calculating Amount", MsgBoxStyle.Exclamation)
+            mBErrorMessageDisplayed = False
             If bGrabFocus Then txtAmount.Focus()
             Return
         End Try
@@ -91,8 +92,9 @@ Public Class dlgAddBIWizard
         Try
             BI.Amount2 = txtAmount2.Text
         Catch
-            DisplayMessage(Err, "Error calculating Amount2", MsgBoxStyle.Exclamation)
             mBErrorMessageDisplayed = True
+            DisplayMessage(Err, "Error calculating Amount2", MsgBoxStyle.Exclamation)
+            mBErrorMessageDisplayed = False
             If bGrabFocus Then txtAmount2.Focus()
             Return
         End Try
@@ -535,8 +537,8 @@ Public Class dlgAddBIWizard
     End Sub
 
     ''' <summary>
-    ''' Enter commits the second amount; if the previous attempt showed an error message, this press
-    ''' only clears the flag.
+    ''' Enter commits the second amount; while an error message is shown, this press only clears
+    ''' the flag.
     ''' </summary>
     Private Sub txtAmount2_Keydown(sender As Object, e As KeyEventArgs) Handles txtAmount2.KeyDown
         'See if Return key is pressed
@@ -551,8 +553,8 @@ Public Class dlgAddBIWizard
     End Sub
 
     ''' <summary>
-    ''' Passes True so that a bad value puts focus back in the box; after an error, the next
-    ''' LostFocus only clears the flag, which avoids a second message as focus moves.
+    ''' Passes True so that a bad value puts focus back in the box; a LostFocus while the error
+    ''' message is shown only clears the flag, which avoids a second message as focus moves.
     ''' </summary>
     Private Sub txtAmount2_LostFocus(sender As Object, e As EventArgs) Handles txtAmount2.LostFocus
         'Lost Focus; update BI
@@ -766,8 +768,8 @@ Public Class dlgAddBIWizard
     End Sub
 
     ''' <summary>
-    ''' Opens the date picker seeded with the current end date and stores whatever PickedDate holds
-    ''' when the dialog closes; the first HideCheckBoxes flag differs from the one used for the
+    ''' Opens the date picker seeded with the current end date and stores what PickedDate holds
+    ''' when the dialog closes with OK; the first HideCheckBoxes flag differs from the one used for the
     ''' starting date. Any exception is reported in a message box.
     ''' </summary>
     Private Sub cmdEndingDate_Click(sender As Object, e As EventArgs) Handles cmdEndingDate.Click
@@ -777,8 +779,7 @@ Public Class dlgAddBIWizard
             PickDate = New dlgPickDate
             PickDate.HideCheckBoxes(False, True, True)
             PickDate.PickedDate = BI.EndDate
-            PickDate.ShowDialog()
-            BI.EndDate = PickDate.PickedDate
+            If PickDate.ShowDialog() = DialogResult.OK Then BI.EndDate = PickDate.PickedDate
             cmdEndingDate.Text = BI.EndDate
             EBI.EndDate = BI.EndDate
             PickDate.Dispose()
@@ -935,7 +936,8 @@ Public Class dlgAddBIWizard
         ' leaves the inserted item in place.
         BI.CopyTo(tempBI)
         BI = Nothing
-        BF.UpdateDisplay()
+        ' The categories below the new item have moved down a row.
+        GetCategories()
         cmdAddItem.Enabled = True               'Allow user to create another item; Don't have to exit here
         cmdExit.Enabled = True
         OK_Button.Enabled = False               'Disable the OK button; can't create another item until current one is installed
@@ -1073,8 +1075,7 @@ Public Class dlgAddBIWizard
             PickDate = New dlgPickDate
             PickDate.HideCheckBoxes(True, True, True)
             PickDate.PickedDate = BI.StartDate
-            PickDate.ShowDialog()
-            BI.StartDate = PickDate.PickedDate
+            If PickDate.ShowDialog() = DialogResult.OK Then BI.StartDate = PickDate.PickedDate
             cmdStartingDate.Text = BI.StartDate
             EBI.StartDate = BI.StartDate
             PickDate.Dispose()

@@ -30,9 +30,9 @@ Public Class dlgEditBudgetItem
     Private mbInitializing As Boolean
 
     ''' <summary>
-    ''' Set after an amount check fails and its message is shown. The next Enter key or LostFocus on
-    ''' either amount box then only clears it and skips the check, so one bad value is reported once
-    ''' rather than again straight away.
+    ''' Set while the message for a failed amount check is shown. An Enter key or LostFocus on either
+    ''' amount box that the message box itself causes then only clears it and skips the check, so
+    ''' one bad value is reported once and the next value typed is checked.
     ''' </summary>
     Private mBErrorMessageDisplayed As Boolean
 
@@ -411,7 +411,7 @@ Public Class dlgEditBudgetItem
     End Sub
 
     ''' <summary>
-    ''' Enter validates the value at once. If a message was just shown for this box, the key only
+    ''' Enter validates the value at once. If a message is being shown for this box, the key only
     ''' clears the flag.
     ''' </summary>
     Private Sub txtAmount2_Keydown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAmount2.KeyDown
@@ -551,8 +551,9 @@ Public Class dlgEditBudgetItem
             BI.Amount = txtAmount.Text
 
         Catch
-            Common.DisplayMessage(Err, "Error calculating Amount", vbExclamation)
             mBErrorMessageDisplayed = True
+            Common.DisplayMessage(Err, "Error calculating Amount", vbExclamation)
+            mBErrorMessageDisplayed = False
             If bGrabFocus Then
                 txtAmount.Focus()
             End If
@@ -581,8 +582,9 @@ Public Class dlgEditBudgetItem
             BI.Amount2 = txtAmount2.Text
 
         Catch
-            Common.DisplayMessage(Err, "Error calculating Amount2", vbExclamation)
             mBErrorMessageDisplayed = True
+            Common.DisplayMessage(Err, "Error calculating Amount2", vbExclamation)
+            mBErrorMessageDisplayed = False
             If bGrabFocus Then
                 txtAmount2.Focus()
             End If
@@ -825,8 +827,8 @@ Public Class dlgEditBudgetItem
 
     End Sub
     ''' <summary>
-    ''' Opens the date picker on the current end date, then stores the date it holds afterwards in
-    ''' BI and on the button. The first HideCheckBoxes argument is False here but True for the start
+    ''' Opens the date picker on the current end date, then stores the date it holds after OK in BI
+    ''' and on the button. The first HideCheckBoxes argument is False here but True for the start
     ''' date. The picker is disposed after use, and any error is shown as a message instead of being
     ''' thrown.
     ''' </summary>
@@ -840,9 +842,7 @@ Public Class dlgEditBudgetItem
             frmPickDate.HideCheckBoxes(False, True, True)
 
             frmPickDate.PickedDate = BI.EndDate
-            frmPickDate.ShowDialog()
-
-            BI.EndDate = frmPickDate.PickedDate
+            If frmPickDate.ShowDialog() = DialogResult.OK Then BI.EndDate = frmPickDate.PickedDate
             cmdEndDate.Text = BI.EndDate
 
             frmPickDate.Dispose()
@@ -1367,9 +1367,7 @@ Public Class dlgEditBudgetItem
             frmPickDate.HideCheckBoxes(True, True, True)
 
             frmPickDate.PickedDate = BI.StartDate
-            frmPickDate.ShowDialog()
-
-            BI.StartDate = frmPickDate.PickedDate
+            If frmPickDate.ShowDialog() = DialogResult.OK Then BI.StartDate = frmPickDate.PickedDate
             cmdStartDate.Text = BI.StartDate
 
             frmPickDate.Dispose()

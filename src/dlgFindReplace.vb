@@ -828,7 +828,8 @@ Public Class dlgFindReplace
     End Sub
     ''' <summary>
     ''' Each call does one step. If the selected row (or the computed start row) holds a match, one
-    ''' occurrence is replaced there and the next matching row is selected. If the first match is in
+    ''' occurrence (under Replace All, every occurrence in the row) is replaced there and the next
+    ''' matching row is selected. If the first match is in
     ''' another row, that row is only selected. Returns True whenever a matching row was found.
     ''' </summary>
     Private Function Replace(Optional ByVal ReplaceAllFlag As Boolean = False) As Boolean
@@ -866,9 +867,9 @@ Public Class dlgFindReplace
                     Case "Budget"
                         ' After a successful replace, the selection moves on to the next matching
                         ' row, so a replacement that contains the search term is not replaced again.
-                        If ReplaceBI(iStartRow, BIs) Then iRow = FindBIText(iStartRow, False, BIs)
+                        If ReplaceBI(iStartRow, BIs, ReplaceAllFlag) Then iRow = FindBIText(iStartRow, False, BIs)
                     Case "Account", "SlaveAccount"
-                        If ReplaceAT(iRow, ATs) Then iRow = FindATText(iStartRow, False, ATs)
+                        If ReplaceAT(iRow, ATs, ReplaceAllFlag) Then iRow = FindATText(iStartRow, False, ATs)
                 End Select
             End If
             mMDIChild.SelectedRow = iRow
@@ -894,65 +895,78 @@ Public Class dlgFindReplace
     End Sub
     ''' <summary>
     ''' Replaces only the first occurrence in the first enabled field that contains the term,
-    ''' checking Date, Description, Amount and Comments in that order. Returns False when no enabled
-    ''' field contains it.
+    ''' checking Date, Description, Amount and Comments in that order; for Replace All, every
+    ''' occurrence in every enabled field. Returns False when no enabled field contains it.
     ''' </summary>
-    Private Function ReplaceAT(ByVal FoundRow As Integer, ByVal ATs As clsATClass.clsAccountTransactions) As Boolean
+    Private Function ReplaceAT(ByVal FoundRow As Integer, ByVal ATs As clsATClass.clsAccountTransactions, ByVal ReplaceAllFlag As Boolean) As Boolean
         Dim at As clsATClass.clsAccountTransaction = ATs(ATs.ATList(FoundRow))
         Dim bCaseSensitive As Boolean = Common.gSettings.ATOptCaseSensitive
+        Dim bReplaced As Boolean = False
         With at
-            If Common.gSettings.ATOptDate Then
-                If StringReplace(.TransactionDate, bCaseSensitive) Then Return True
+            If Common.gSettings.ATOptDate AndAlso StringReplace(.TransactionDate, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.ATOptDescription Then
-                If StringReplace(.Description, bCaseSensitive) Then Return True
+            If Common.gSettings.ATOptDescription AndAlso StringReplace(.Description, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.ATOptAmount Then
-                If StringReplace(.Amount, bCaseSensitive) Then Return True
+            If Common.gSettings.ATOptAmount AndAlso StringReplace(.Amount, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.ATOptComments Then
-                If StringReplace(.Comments, bCaseSensitive) Then Return True
+            If Common.gSettings.ATOptComments AndAlso StringReplace(.Comments, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
         End With
-        Return False
+        Return bReplaced
     End Function
     ''' <summary>
     ''' Budget counterpart of ReplaceAT, with the fields checked in the order Start Date, End Date,
     ''' Description, Amount, Variable Amount and Comments.
     ''' </summary>
-    Private Function ReplaceBI(ByVal FoundRow As Integer, ByVal BIs As clsBIClass.clsBudgetItems) As Boolean
+    Private Function ReplaceBI(ByVal FoundRow As Integer, ByVal BIs As clsBIClass.clsBudgetItems, ByVal ReplaceAllFlag As Boolean) As Boolean
         Dim bi As clsBIClass.clsBudgetItem = BIs(BIs.BIList(FoundRow))
         Dim bCaseSensitive As Boolean = Common.gSettings.BIOptCaseSensitive
+        Dim bReplaced As Boolean = False
 
         With bi
-            If Common.gSettings.BIOptStartDate Then
-                If StringReplace(.StartDate, bCaseSensitive) Then Return True
+            If Common.gSettings.BIOptStartDate AndAlso StringReplace(.StartDate, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.BIOptEndDate Then
-                If StringReplace(.EndDate, bCaseSensitive) Then Return True
+            If Common.gSettings.BIOptEndDate AndAlso StringReplace(.EndDate, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.BIOptDescription Then
-                If StringReplace(.Description, bCaseSensitive) Then Return True
+            If Common.gSettings.BIOptDescription AndAlso StringReplace(.Description, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.BIOptAmount Then
-                If StringReplace(.Amount, bCaseSensitive) Then Return True
+            If Common.gSettings.BIOptAmount AndAlso StringReplace(.Amount, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.BIOptAmount2 Then
-                If StringReplace(.Amount2, bCaseSensitive) Then Return True
+            If Common.gSettings.BIOptAmount2 AndAlso StringReplace(.Amount2, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
-            If Common.gSettings.BIOptComments Then
-                If StringReplace(.Comments, bCaseSensitive) Then Return True
+            If Common.gSettings.BIOptComments AndAlso StringReplace(.Comments, bCaseSensitive, ReplaceAllFlag) Then
+                If Not ReplaceAllFlag Then Return True
+                bReplaced = True
             End If
         End With
-        Return False
+        Return bReplaced
     End Function
     ''' <summary>
     ''' Replaces the first occurrence of FromText in Text, which is passed ByRef, with ReplaceText.
     ''' The position is found on a lower-cased copy when the search is not case-sensitive, but the
-    ''' pieces kept come from the original Text, so their casing is preserved. Returns False and
-    ''' leaves Text unchanged when there is no match.
+    ''' pieces kept come from the original Text, so their casing is preserved. With ReplaceAllFlag,
+    ''' every occurrence is replaced in one pass, so a replacement holding the term is not searched
+    ''' again. Returns False and leaves Text unchanged when there is no match.
     ''' </summary>
-    Private Function StringReplace(ByRef Text As String, ByVal CaseSensitive As Boolean) As Boolean
+    Private Function StringReplace(ByRef Text As String, ByVal CaseSensitive As Boolean, ByVal ReplaceAllFlag As Boolean) As Boolean
         Dim iPos As Integer
         Dim szOldText As String
         Dim szFindText As String
@@ -964,6 +978,10 @@ Public Class dlgFindReplace
             szFindText = LCase(Common.gFindAndReplace.FromText)
         End If
         iPos = InStr(szOldText, szFindText)
+        If iPos > 0 And ReplaceAllFlag Then
+            Text = Strings.Replace(Text, Common.gFindAndReplace.FromText, Common.gFindAndReplace.ReplaceText, 1, -1, If(CaseSensitive, CompareMethod.Binary, CompareMethod.Text))
+            Return True
+        End If
         Select Case iPos
             Case 0
                 Return False

@@ -274,17 +274,15 @@ Public Class dlgPickDate
     End Sub
 
     ''' <summary>
-    ''' Keeps the calendar's month and day and moves it to the year picked in the list.
+    ''' Keeps the calendar's month and day and moves it to the year picked in the list; 29 February
+    ''' moved to a year that is not a leap year becomes the 28th. The blank entry leaves the
+    ''' calendar's year as it is.
     ''' </summary>
     Private Sub cboYear_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYear.SelectedValueChanged
-        Dim szMonth As String
-        Dim szDay As String
+        Dim dtStart As Date = MonthCalendar1.SelectionRange.Start
         Dim szYear As String
-        szMonth = MonthCalendar1.SelectionRange.Start.Month.ToString()
-        szDay = MonthCalendar1.SelectionRange.Start.Day.ToString()
         szYear = cboYear.SelectedItem
-        mszPD = szMonth & "/" & szDay & "/" & szYear
-        MonthCalendar1.SetDate(Date.Parse(mszPD))
+        If IsNumeric(szYear) Then MonthCalendar1.SetDate(dtStart.AddYears(CInt(szYear) - dtStart.Year))
         UpdateDate()
     End Sub
 

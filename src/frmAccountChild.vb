@@ -433,7 +433,8 @@ Public Class frmAccountChild : Implements IChildForm
         Dim intColumnWidth As Integer
         mszColumnWidths = "70|"
         For intCount As Integer = 1 To DGV.Columns.Count - 1
-            intColumnWidth = DGV.Columns(intCount).GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, False)
+            DGV.AutoResizeColumn(intCount, DataGridViewAutoSizeColumnMode.AllCells)
+            intColumnWidth = DGV.Columns(intCount).Width
             If intColumnWidth > 400 Then
                 intColumnWidth = 400
             End If
@@ -1369,7 +1370,8 @@ Public Class frmAccountChild : Implements IChildForm
     End Sub
     ''' <summary>
     ''' Lets the user pick the account's checkoff date, which CheckOffItem stamps onto rows. The
-    ''' dialog starts at the current date, and its choice is stored in ATs and shown on the button.
+    ''' dialog starts at the current date, and its choice is stored in ATs and shown on the button;
+    ''' Cancel keeps the date.
     ''' If the dialog fails to open, the method returns without changing the date.
     ''' </summary>
     Private Sub cmdCheckoffDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCheckoffDate.Click
@@ -1385,6 +1387,7 @@ Public Class frmAccountChild : Implements IChildForm
                 Common.DisplayMessage(Err, "Cannot Pick Date", MsgBoxStyle.Critical)
                 Exit Sub
             End Try
+            If dlg.DialogResult <> DialogResult.OK Then Exit Try
             ATs.CheckedOffDate = dlg.PickedDate
             cmdCheckoffDate.Text = ATs.CheckedOffDate
             dlg.Dispose()
@@ -2281,10 +2284,10 @@ Public Class frmAccountChild : Implements IChildForm
                 intFirstColumn = 0
             End If
             ' The top row is remembered by ID rather than by index, because rows may have moved by
-            ' the time the grid is refilled.
+            ' the time the grid is refilled. The grid may still show rows already deleted.
             intFirstRow = DGV.FirstDisplayedScrollingRowIndex()
 
-            If intFirstRow >= 0 Then
+            If intFirstRow >= 0 And intFirstRow < ATs.Count Then
                 strDesiredRowID = ATs.ATList(intFirstRow)
             Else
                 strDesiredRowID = ATs.ATList(0)

@@ -1241,7 +1241,7 @@ Partial Public Class frmBudgetChild
                     ' This is where each item's Row is kept equal to its position in BIList.
                     B.Row() = i
                     If B.Mode = Common.BIMODE.CATEGORY Then
-                        Values = {B.Comments, "", "", "", "", "", "", "", False, False, False, False, False, False, "", ""}
+                        Values = {B.Comments, "", "", "", "", "", "", "", False, False, False, False, False, "", ""}
                     Else
                         Frequency = GetFreq(BIs.Item(BIs.BIList(i)))
                         Values = New Object() {B.StartDate, B.EndDate, B.TType, Frequency, B.Offset, B.Description, B.Amount, B.Comments, B.AvoidSaturday, B.AvoidSunday, B.SameWeekAndDay, B.LastWeekOfMonth, B.VariableAmount, B.WeekOfMonth, B.Amount2}
@@ -1436,8 +1436,8 @@ Partial Public Class frmBudgetChild
     End Sub
 
     ''' <summary>
-    ''' Keeps the first column at 70 pixels and sets every other column to its preferred width over
-    ''' all cells, capped at 400; a preferred width of 520 becomes 400. The result goes through
+    ''' Keeps the first column at 70 pixels and sizes every other column to its widest cell, capped
+    ''' at 400; a preferred width of 520 becomes 400. The result goes through
     ''' mszColumnWidths and SetColumnWidths like any other width string, but it is not stored in the
     ''' settings.
     ''' </summary>
@@ -1447,7 +1447,8 @@ Partial Public Class frmBudgetChild
         Me.mszColumnWidths = "70|"
         For i = 1 To DGV.Columns.Count - 1
             Dim X As Integer
-            X = Me.DGV.Columns(i).GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, False)
+            Me.DGV.AutoResizeColumn(i, DataGridViewAutoSizeColumnMode.AllCells)
+            X = Me.DGV.Columns(i).Width
             If X > 400 Then X = 400
             mszColumnWidths += X.ToString + "|"
         Next
@@ -1798,6 +1799,7 @@ Partial Public Class frmBudgetChild
                 Common.DisplayMessage(EO, "Cannot Pick Date", MsgBoxStyle.Critical)
                 Exit Sub
             End Try
+            If dlg.DialogResult <> DialogResult.OK Then Exit Try
 
             ' The picked value is read as a string and converted with CType, so it must be date
             ' text that the current culture can parse.
@@ -2326,6 +2328,7 @@ Partial Public Class frmBudgetChild
                 dlg.Dispose()
                 Exit Sub
             End Try
+            If dlg.DialogResult <> DialogResult.OK Then Exit Try
             Dim R As String = dlg.PickedDate
             D1 = CType(R, Date)
             D2 = CType(Me.BIs.EndDate, Date)

@@ -638,14 +638,15 @@ Partial Public Class frmBudgetMDI
                     Form.Show()
                     Form.Activate()
                     Childform = CType(Form, IChildForm)
-                    ' If reading fails, the half-built form is closed and disposed, and the file
-                    ' is not added to the recent-files list.
+                    ' If reading fails, the half-built form is closed without the save prompt and
+                    ' disposed, and the file is not added to the recent-files list.
                     If Childform.ReadItems Then
                         If gSettings.Trace Then Trace.WriteLine("OF:Items Read")
                         gMRUList.AddRecentFile(szFilename)
                         Childform.UpdateDisplay()
                     Else
                         If gSettings.Trace Then Trace.WriteLine("OF: ReadItems failed")
+                        Childform.CloseWithoutSaving = True
                         Form.Close()
                         Form.Dispose()
                         Childform = Nothing

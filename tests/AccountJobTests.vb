@@ -116,7 +116,7 @@ Public Class AccountJobTests
     End Sub
 
     <Fact>
-    Public Sub ColumnWidthsAreSavedResetAndRestored()
+    Public Sub ColumnWidthsAreSavedResetRestoredAndFitted()
         UI.Run(Sub()
                    Dim account As frmAccountChild = Sample("widths.acnt")
                    account.DGV.Columns(2).Width = 230
@@ -127,7 +127,7 @@ Public Class AccountJobTests
                    MDI.mnuRestoreSavedColumnWidths.PerformClick()
                    Assert.Equal(230, account.DGV.Columns(2).Width)
                    MDI.mnuFitColumnWidths.PerformClick()
-                   Assert.True(account.DGV.Columns(2).Width < 230)
+                   BudgetTests.AssertColumnsShowTheirWidestText(account.DGV)
                    Program.CloseChildren()
                End Sub)
     End Sub

@@ -136,4 +136,48 @@ Public Class AccountTests
                    Program.CloseChildren()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ACheckOffDateKeptOnCancelAndChangedOnOKIsSaved()
+        UI.Run(Sub()
+                   Dim account As frmAccountChild = OpenAccount("checkoff.acnt", SampleLines)
+                   For Each szButton As String In {"Cancel", "OK"}
+                       Dim szPress As String = szButton
+                       UI.Expect(Sub(f)
+                                     CType(f, dlgPickDate).PickedDate = "2/15/2024"
+                                     UI.Click(f, szPress)
+                                 End Sub)
+                       account.cmdCheckoffDate.PerformClick()
+                       UI.Pump()
+                       Assert.Equal(szButton = "OK", account.IsDirty)
+                   Next
+                   Assert.Equal("2/15/2024", account.cmdCheckoffDate.Text)
+                   UI.Press("Yes")
+                   MDI.mnuClose.PerformClick()
+                   UI.Pump()
+                   Assert.StartsWith("1.0" & vbTab & "2/15/2024" & vbTab, File.ReadAllLines(Path.Combine(Program.Work, "checkoff.acnt"))(0))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteToEndFromTheTopRowOfAScrolledGridLeavesTheGridUsable()
+        UI.Run(Sub()
+                   Dim lines As New List(Of String) From {SampleLines(0)}
+                   For i As Integer = 1 To 40
+                       lines.Add("3/" & i Mod 28 + 1 & "/2024" & vbTab & "B" & vbTab & "Item " & i & vbTab & "1.00" & vbTab & vbTab & vbTab)
+                   Next
+                   Dim account As frmAccountChild = OpenAccount("toend.acnt", lines.ToArray())
+                   account.DGV.FirstDisplayedScrollingRowIndex = 30
+                   BudgetTests.SelectRows(account.DGV, 30)
+                   UI.Press("OK")
+                   MDI.mnuDeleteToEnd.PerformClick()
+                   UI.Pump()
+                   Assert.DoesNotContain(UI.Seen, Function(s) s.Contains("failed"))
+                   Assert.Equal(30, account.DGV.Rows.Count)
+                   Assert.Equal("970.00", account.txtEndingBalance.Text)
+                   BudgetTests.SelectRows(account.DGV, 2)
+                   Assert.Equal(CStr(account.DGV.Rows(2).Cells(2).Value), account.txtDescription.Text)
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
 End Class

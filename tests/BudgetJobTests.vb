@@ -135,7 +135,7 @@ Public Class BudgetJobTests
                    MDI.mnuRestoreSavedColumnWidths.PerformClick()
                    Assert.Equal(220, budget.DGV.Columns(5).Width)
                    MDI.mnuFitColumnWidths.PerformClick()
-                   Assert.True(budget.DGV.Columns(5).Width < 220)
+                   BudgetTests.AssertColumnsShowTheirWidestText(budget.DGV)
                    Program.CloseChildren()
                End Sub)
     End Sub

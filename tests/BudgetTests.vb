@@ -35,6 +35,16 @@ Public Class BudgetTests
         UI.Pump(100)
     End Sub
 
+    ''' <summary>Each column after the first is as wide as its widest text, header included, up to 400.</summary>
+    Public Shared Sub AssertColumnsShowTheirWidestText(ByVal grid As DataGridView)
+        For i As Integer = 1 To grid.ColumnCount - 1
+            Dim texts As New List(Of String) From {grid.Columns(i).HeaderText}
+            texts.AddRange(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(i).FormattedValue).OfType(Of String)())
+            Dim intWidest As Integer = texts.Max(Function(t) TextRenderer.MeasureText(t, grid.Font).Width)
+            Assert.True(grid.Columns(i).Width >= Math.Min(intWidest, 400), grid.Columns(i).HeaderText & " is " & grid.Columns(i).Width & " wide for text of " & intWidest)
+        Next
+    End Sub
+
     Public Shared Function Descriptions(ByVal budget As frmBudgetChild) As String
         Return String.Join(",", budget.BudgetItems.BIList.Select(Function(id) budget.BudgetItems.Item(CStr(id)).Description))
     End Function
@@ -50,6 +60,7 @@ Public Class BudgetTests
                    Assert.Equal("6908.50", budget.txtEndingBalance.Text)
                    Assert.Equal("01/01/2025", budget.cmdStartDate.Text)
                    Assert.False(budget.IsDirty)
+                   Assert.DoesNotContain(budget.DGV.Rows(0).Cells.Cast(Of DataGridViewCell)(), Function(c) TypeOf c Is DataGridViewTextBoxCell AndAlso CStr(c.Value) = "False")
                    Program.CloseChildren()
                End Sub)
     End Sub
@@ -156,13 +167,37 @@ Public Class BudgetTests
     End Sub
 
     <Fact>
-    Public Sub ABudgetFileWithABadLineShowsTheErrorAndLeavesNoWindow()
+    Public Sub ABudgetFileWithABadLineShowsTheErrorAndLeavesNoWindowAndTheFileUnchanged()
         UI.Run(Sub()
-                   Dim budget As frmBudgetChild = OpenBudget("bad.bud", "9.9" & vbTab & "01/01/2025" & vbTab & "03/31/2025" & vbTab & "1000.00", "garbage")
+                   Dim budget As frmBudgetChild = OpenBudget("bad.bud", SampleLines(0), SampleLines(2), "01/05/2025" & vbTab & vbTab & "B" & vbTab & "Bad" & vbTab & "abc" & vbTab & "M")
                    Assert.Null(budget)
                    Assert.Empty(Program.MDI().MdiChildren)
                    Assert.Contains(UI.Seen, Function(s) s.Contains("Cannot read"))
                    Assert.DoesNotContain(UI.Seen, Function(s) s.Contains("Save"))
+                   Assert.Contains(File.ReadAllLines(Path.Combine(Program.Work, "bad.bud")), Function(l) l.Contains("Bad" & vbTab & "abc"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CancelInTheDatePickerKeepsTheDateAndItsYearListTakesABlankYearAndALeapDay()
+        UI.Run(Sub()
+                   Dim budget As frmBudgetChild = OpenBudget("cancel.bud", SampleLines)
+                   Dim szPicked As String = ""
+                   UI.Expect(Sub(f)
+                                 Dim dlg As dlgPickDate = CType(f, dlgPickDate)
+                                 dlg.PickedDate = "2/29/2024"
+                                 dlg.cboYear.SelectedItem = "2025"
+                                 dlg.cboYear.SelectedIndex = 0
+                                 szPicked = dlg.PickedDate
+                                 UI.Click(dlg, "Cancel")
+                             End Sub)
+                   budget.cmdStartDate.PerformClick()
+                   UI.Pump()
+                   Assert.Equal("2/28/2025", szPicked)
+                   Assert.Equal("01/01/2025", budget.cmdStartDate.Text)
+                   Assert.Equal(26, Slave(budget).AccountTransactions.Count)
+                   Assert.False(budget.IsDirty)
+                   Program.CloseChildren()
                End Sub)
     End Sub
 End Class

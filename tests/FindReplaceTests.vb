@@ -101,4 +101,32 @@ Public Class FindReplaceTests
                    Program.CloseChildren()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ReplaceAllChangesEveryOccurrenceInEverySearchedFieldOfBudgetsAndAccounts()
+        UI.Run(Sub()
+                   Dim budget As frmBudgetChild = BudgetTests.OpenBudget("all.bud", BudgetTests.SampleLines)
+                   MDI.mnuReplace.PerformClick()
+                   UI.Pump()
+                   Dim dlg As dlgFindReplace = Dialog()
+                   dlg.cboReplaceFind.Text = "pay"
+                   dlg.cboReplaceReplaceWith.Text = "wage"
+                   dlg.btnReplaceReplaceAll.PerformClick()
+                   Dim paycheck As clsBIClass.clsBudgetItem = budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(1)))
+                   Assert.Equal("wagecheck", paycheck.Description)
+                   Assert.Equal("biweekly wage", paycheck.Comments)
+                   dlg.Close()
+                   Dim account As frmAccountChild = AccountTests.OpenAccount("all.acnt", AccountTests.SampleLines)
+                   MDI.mnuReplace.PerformClick()
+                   UI.Pump()
+                   dlg = Dialog()
+                   dlg.cboReplaceFind.Text = "e"
+                   dlg.cboReplaceReplaceWith.Text = "3"
+                   dlg.btnReplaceReplaceAll.PerformClick()
+                   Assert.Equal("Paych3ck,R3nt,Comma lin3,Groc3ri3s", AccountTests.Column(account, 2))
+                   Assert.Equal("January pay,,old styl3,stor3", AccountTests.Column(account, 6))
+                   dlg.Close()
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
 End Class

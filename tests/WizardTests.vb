@@ -77,22 +77,65 @@ Public Class WizardTests
     End Sub
 
     <Fact>
-    Public Sub EditBudgetItemRefusesANonNumericAmount()
+    Public Sub EditBudgetItemRefusesANonNumericAmountOnceAndTakesTheNextOne()
         UI.Run(Sub()
                    Dim budget As frmBudgetChild = BudgetTests.OpenBudget("edit.bud", BudgetTests.SampleLines)
                    BudgetTests.SelectRows(budget.DGV, 3)
                    UI.Expect(Sub(f)
                                  Dim dlg As dlgEditBudgetItem = CType(f, dlgEditBudgetItem)
-                                 dlg.txtAmount.Focus()
-                                 dlg.txtAmount.Text = "abc"
-                                 dlg.OK_Button.Focus()
-                                 UI.Pump(300)
-                                 dlg.Cancel_Button.PerformClick()
+                                 UI.Type(dlg.txtAmount, "abc", dlg.OK_Button)
+                                 UI.Type(dlg.txtAmount, "925.25", dlg.OK_Button)
+                                 dlg.OK_Button.PerformClick()
                              End Sub)
                    MDI.mnuEdit.PerformClick()
                    UI.Pump()
                    Assert.Single(UI.Seen, Function(s) s.Contains("Error calculating Amount"))
-                   Assert.Equal("900.00", budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(3))).Amount)
+                   Assert.Equal("925.25", budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(3))).Amount)
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
+
+    ''' <summary>Fills the wizard's open item for a category and finishes it with OK.</summary>
+    Private Shared Sub AddWithWizard(ByVal wizard As dlgAddBIWizard, ByVal szCategory As String, ByVal szDescription As String, ByVal ParamArray aszAmounts() As String)
+        If Not wizard.OK_Button.Enabled Then wizard.cmdAddItem.PerformClick()
+        wizard.lstCategories.SelectedItem = szCategory
+        wizard.TC.SelectedTab = wizard.tpDescription
+        UI.Type(wizard.txtDescription, szDescription, wizard.cmdNext)
+        wizard.TC.SelectedTab = wizard.tpAmount
+        For Each szAmount As String In aszAmounts
+            UI.Type(wizard.txtAmount, szAmount, wizard.cmdNext)
+            UI.Pump(300)
+        Next
+        wizard.TC.SelectedTab = wizard.tpFinish
+        wizard.OK_Button.PerformClick()
+        UI.Pump()
+    End Sub
+
+    <Fact>
+    Public Sub ItemsAddedInOneWizardSessionLandInTheirCategoriesAndARejectedAmountIsReportedOnce()
+        UI.Run(Sub()
+                   Program.CloseChildren()
+                   UI.Expect(Sub(f)
+                                 Dim dlg As dlgNewBudgetWizard = CType(f, dlgNewBudgetWizard)
+                                 dlg.chkDeposits.Checked = True
+                                 dlg.chkInsurances.Checked = True
+                                 dlg.chkRents.Checked = True
+                                 dlg.chkUtilities.Checked = True
+                                 dlg.optSaveLater.PerformClick()
+                                 dlg.cmdCreateBudget.PerformClick()
+                             End Sub)
+                   MDI.mnuNewBudgetWizard.PerformClick()
+                   UI.Pump()
+                   Dim budget As frmBudgetChild = MDI.MdiChildren.OfType(Of frmBudgetChild)().Single()
+                   Dim wizard As dlgAddBIWizard = Application.OpenForms.OfType(Of dlgAddBIWizard)().Single()
+                   AddWithWizard(wizard, "Deposits", "Paycheck", "abc", "1500.00")
+                   AddWithWizard(wizard, "Rents", "Rent", "900.00")
+                   AddWithWizard(wizard, "Insurances", "Car insurance", "80.00")
+                   AddWithWizard(wizard, "Utilities", "Electric", "60.00")
+                   Assert.Equal("#Deposits,Paycheck,#Insurances,Car insurance,#Rents,Rent,#Utilities,Electric", Categories(budget))
+                   Assert.Single(UI.Seen, Function(s) s.Contains("Error calculating Amount"))
+                   Assert.Equal("1500.00", budget.BudgetItems.Item(CStr(budget.BudgetItems.BIList(1))).Amount)
+                   wizard.cmdExit.PerformClick()
                    Program.CloseChildren()
                End Sub)
     End Sub
