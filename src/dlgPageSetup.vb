@@ -86,11 +86,12 @@ Public Class dlgPageSetup
             mPaS.PrinterSettings.PrinterName = mPD.PrinterName
             ' PrintableArea and PaperSize are in hundredths of an inch, and the spinners are in
             ' inches. For example, a Left of 25 gives a minimum of 0.25, and a Width of 850 with a
-            ' Right of 825 gives a right minimum of 0.25.
+            ' Right of 825 gives a right minimum of 0.25. A printer that reports an empty printable
+            ' area sets no minimum.
             nudLeftMargin.Minimum = mPaS.PrintableArea.Left / 100
             nudTopMargin.Minimum = mPaS.PrintableArea.Top / 100
-            nudRightMargin.Minimum = (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100
-            nudBottomMargin.Minimum = (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100
+            nudRightMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100)
+            nudBottomMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100)
         End If
         OK_Button.Enabled = mPD.IsValid
     End Sub
@@ -116,7 +117,7 @@ Public Class dlgPageSetup
             ' Sizes the array to the printer's paper count. A count of zero gives an empty array,
             ' and the fill loop below then does not run.
             ReDim mPD.Papers(mPrS.PaperSizes.Count - 1)
-            mPrS.PaperSizes.CopyTo(mPD.Papers, 0)
+            CType(mPrS.PaperSizes, ICollection).CopyTo(mPD.Papers, 0)
 
             iSelectedIndex = -1
 
@@ -154,8 +155,8 @@ Public Class dlgPageSetup
         nudLeftMargin.Minimum = mPaS.PrintableArea.Left / 100
         nudTopMargin.Minimum = mPaS.PrintableArea.Top / 100
 
-        nudRightMargin.Minimum = (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100
-        nudBottomMargin.Minimum = (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100
+        nudRightMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100)
+        nudBottomMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100)
         OK_Button.Enabled = mPD.IsValid
     End Sub
 
@@ -277,7 +278,7 @@ Public Class dlgPageSetup
                 aPrintDoc = New Printing.PrintDocument
                 aPrintDoc.PrinterSettings.PrinterName = cboPrinter.SelectedItem
                 ReDim mPD.Papers(aPrintDoc.PrinterSettings.PaperSizes.Count - 1)
-                aPrintDoc.PrinterSettings.PaperSizes.CopyTo(mPD.Papers, 0)
+                CType(aPrintDoc.PrinterSettings.PaperSizes, ICollection).CopyTo(mPD.Papers, 0)
             End If
 
             iIndex = -1
@@ -338,8 +339,8 @@ Public Class dlgPageSetup
             nudLeftMargin.Minimum = mPaS.PrintableArea.Left / 100
             nudTopMargin.Minimum = mPaS.PrintableArea.Top / 100
 
-            nudRightMargin.Minimum = (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100
-            nudBottomMargin.Minimum = (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100
+            nudRightMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100)
+            nudBottomMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100)
         End If
 
         Application.DoEvents()

@@ -447,7 +447,7 @@ Public Class frmAccountChild : Implements IChildForm
     ''' Builds the regular and bold print fonts, sized in points, from the page-setup settings.
     ''' </summary>
     Private Sub GetFonts()
-        mFont = New Font(Common.gSettings.BudgetPageSetupData.FontName, Common.gSettings.AcntPageSetupData.FontSize, FontStyle.Regular, GraphicsUnit.Point)
+        mFont = New Font(Common.gSettings.AcntPageSetupData.FontName, Common.gSettings.AcntPageSetupData.FontSize, FontStyle.Regular, GraphicsUnit.Point)
         mFontB = New Font(mFont, FontStyle.Bold)
     End Sub
 
@@ -2591,6 +2591,8 @@ Public Class frmAccountChild : Implements IChildForm
         Dim sngPageBottom As Single
         Dim intVisibleRowCount As Integer
         Dim intPageNumber As Integer = 0
+        Dim intRowCount As Integer = mVisibleRows.Count
+        If mPD.DefaultPageSettings.PrinterSettings.PrintRange = PrintRange.Selection Then intRowCount = mSelections.Count
         G.PageUnit = GraphicsUnit.Inch
         G.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         G.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAliasGridFit
@@ -2647,6 +2649,8 @@ Public Class frmAccountChild : Implements IChildForm
                         End If
                         .CommHeight = dsngMeasureComm.Height
                         sngMeasure = (.DescriptionHeight + .CommHeight)
+                        ' A row with no description and no comment still takes one line.
+                        If sngMeasure < msngLineHeight Then sngMeasure = msngLineHeight
                         If sngMeasure + .Y > msngPaperHeight - msngMarginBottom Then
                             ' this item does not fit on this page
                             intVisibleRowCount -= 1
@@ -2660,13 +2664,88 @@ Public Class frmAccountChild : Implements IChildForm
                             sngPageBottom += sngMeasure + msngSpaceAfter
                         End If
                     End With
-                Loop Until blnPageFull Or intVisibleRowCount = mVisibleRows.Count
+                Loop Until blnPageFull Or intVisibleRowCount = intRowCount
             End With
-        Loop Until intVisibleRowCount = mVisibleRows.Count
+        Loop Until intVisibleRowCount = intRowCount
         mbIsPaginated = True
         mintPageCount = intPageNumber
         Return True
     End Function
+    ''' <summary>
+    ''' Draws one page. The first call lays out every page with Paginate and starts at the first
+    ''' page of the print range (From for SomePages); a failed layout ends the run. Each page gets
+    ''' the column headings in two rows at the top margin, each transaction at the Y that Paginate
+    ''' gave it with its comments below the description, and the page number below the bottom
+    ''' margin. HasMorePages stays True until the last page of the range has been drawn.
+    ''' </summary>
+    Private Sub mPD_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles mPD.PrintPage
+        Dim G As Graphics = e.Graphics
+        Dim atTemp As clsATClass.clsAccountTransaction
+        Dim pgItem As clsPrintInfo.clsPrintItem
+        Dim sngX(5) As Single
+        Dim intLastPage As Integer
+
+        With mPD.DefaultPageSettings.PrinterSettings
+            If Not mbIsPaginated Then
+                If Not Paginate(G) Then
+                    e.HasMorePages = False
+                    Exit Sub
+                End If
+                mintPageNumber = If(.PrintRange = PrintRange.SomePages, .FromPage, 1)
+            Else
+                G.PageUnit = GraphicsUnit.Inch
+            End If
+            intLastPage = If(.PrintRange = PrintRange.SomePages, Math.Min(.ToPage, mintPageCount), mintPageCount)
+        End With
+        mSFCenter = DirectCast(mSF.Clone, StringFormat)
+        mSFCenter.Alignment = StringAlignment.Center
+        mSFRight = DirectCast(mSF.Clone, StringFormat)
+        mSFRight.Alignment = StringAlignment.Far
+
+        ' Columns in grid order: date, type, description, amount, checked off and balance.
+        sngX(0) = msngMarginLeft
+        sngX(1) = sngX(0) + msngDateWidth + msngGapWidth
+        sngX(2) = sngX(1) + msngTTWidth + msngGapWidth
+        sngX(3) = sngX(2) + msngDescWidth + msngGapWidth
+        sngX(4) = sngX(3) + msngAmountWidth + msngGapWidth
+        sngX(5) = sngX(4) + msngCheckOffWidth + msngGapWidth
+        mHDateRect1 = New RectangleF(sngX(0), msngMarginTop, msngDateWidth, msngLineHeight)
+        mHDateRect2 = New RectangleF(sngX(0), msngMarginTop + msngLineHeight, msngDateWidth, msngLineHeight)
+        mHTypeRect1 = New RectangleF(sngX(1), msngMarginTop, msngTTWidth, msngLineHeight)
+        mHTypeRect2 = New RectangleF(sngX(1), msngMarginTop + msngLineHeight, msngTTWidth, msngLineHeight)
+        mHDescRect = New RectangleF(sngX(2), msngMarginTop + msngLineHeight, msngDescWidth, msngLineHeight)
+        mHAmtRect = New RectangleF(sngX(3), msngMarginTop + msngLineHeight, msngAmountWidth, msngLineHeight)
+        mHCKOffRect1 = New RectangleF(sngX(4), msngMarginTop, msngCheckOffWidth, msngLineHeight)
+        mHCKOffRect2 = New RectangleF(sngX(4), msngMarginTop + msngLineHeight, msngCheckOffWidth, msngLineHeight)
+        mHBalRect = New RectangleF(sngX(5), msngMarginTop + msngLineHeight, msngBalanceWidth, msngLineHeight)
+        G.DrawString(Common.ATCOLHEAD_TRANSACTION, mFontB, Brushes.Black, mHDateRect1, mSF)
+        G.DrawString(Common.ATCOLHEAD_DATE, mFontB, Brushes.Black, mHDateRect2, mSF)
+        G.DrawString(Common.ATCOLHEAD_CHECKNO, mFontB, Brushes.Black, mHTypeRect1, mSFCenter)
+        G.DrawString(Common.ATCOLHEAD_TYPE, mFontB, Brushes.Black, mHTypeRect2, mSFCenter)
+        G.DrawString(Common.ATCOLHEAD_DESCRIPTION, mFontB, Brushes.Black, mHDescRect, mSF)
+        G.DrawString(Common.ATCOLHEAD_AMOUNT, mFontB, Brushes.Black, mHAmtRect, mSFRight)
+        G.DrawString(Common.ATCOLHEAD_CHECKED, mFontB, Brushes.Black, mHCKOffRect1, mSFCenter)
+        G.DrawString(Common.ATCOLHEAD_OFF, mFontB, Brushes.Black, mHCKOffRect2, mSFCenter)
+        G.DrawString(Common.ATCOLHEAD_BALANCE, mFontB, Brushes.Black, mHBalRect, mSFRight)
+
+        For i As Integer = 1 To mPages(mintPageNumber).PageItems.Count
+            pgItem = mPages(mintPageNumber).PageItems(i)
+            atTemp = ATs(pgItem.ItemID)
+            G.DrawString(atTemp.TransactionDate, mFont, Brushes.Black, New RectangleF(sngX(0), pgItem.Y, msngDateWidth, msngLineHeight), mSF)
+            G.DrawString(atTemp.TType, mFont, Brushes.Black, New RectangleF(sngX(1), pgItem.Y, msngTTWidth, msngLineHeight), mSFCenter)
+            G.DrawString(atTemp.Description, mFont, Brushes.Black, New RectangleF(sngX(2), pgItem.Y, msngDescWidth, pgItem.DescriptionHeight), mSF)
+            G.DrawString(atTemp.Amount, mFont, Brushes.Black, New RectangleF(sngX(3), pgItem.Y, msngAmountWidth, msngLineHeight), mSFRight)
+            G.DrawString(atTemp.CheckedOff, mFont, Brushes.Black, New RectangleF(sngX(4), pgItem.Y, msngCheckOffWidth, msngLineHeight), mSFCenter)
+            G.DrawString(atTemp.Balance, mFont, Brushes.Black, New RectangleF(sngX(5), pgItem.Y, msngBalanceWidth, msngLineHeight), mSFRight)
+            If pgItem.CommHeight > 0 Then
+                G.DrawString(atTemp.Comments, mFont, Brushes.Black, New RectangleF(sngX(2), pgItem.Y + pgItem.DescriptionHeight, msngDescWidth, pgItem.CommHeight), mSF)
+            End If
+        Next
+
+        G.DrawString("Page " & mintPageNumber, mFont, Brushes.Black, New RectangleF(msngMarginLeft, msngPaperHeight - msngMarginBottom, msngTextWidth, msngLineHeight), mSFCenter)
+        mintPageNumber += 1
+        e.HasMorePages = mintPageNumber <= intLastPage
+    End Sub
     Private Sub mPD_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles mPD.QueryPageSettings
 
     End Sub

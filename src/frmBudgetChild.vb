@@ -2846,12 +2846,13 @@ Partial Public Class frmBudgetChild
                 If added Then
                     ' An item that would cross the bottom margin is removed from this page and bik
                     ' steps back, so the same item is measured again as the first item of the next
-                    ' page.
+                    ' page, and a selection is not done until it is placed.
                     If RA + PageItem.Y > msngPaperHeight - msngMarginBottom Then
                         'item can't fit: back up so this item starts the next page
                         bik -= 1
                         Page.PageItems.Remove(PageItem.ID)
                         BIDone = True
+                        BISPrinted = False
                     Else
                         'Item can fit on the page: Set the start of the next budget item
                         PrintStartedAt = PrintStartedAt + RA + msngSpaceAfter
@@ -2865,6 +2866,94 @@ Partial Public Class frmBudgetChild
 
         Return True ' Pagination successful through end of source
     End Function
+
+    ''' <summary>
+    ''' Draws one page. The first call lays out every page with Paginate and starts at the first
+    ''' page of the print range (From for SomePages); a failed layout ends the run. Each page gets
+    ''' the column headings in two rows (Start over End, Type over Days After, Amount over How Often,
+    ''' Description over Comments, then the options), its items at the Y that Paginate gave them
+    ''' and the page number below the bottom margin; page one also gets the budget summary above
+    ''' the headings. Categories print their name in bold across the row. HasMorePages stays True
+    ''' until the last page of the range has been drawn.
+    ''' </summary>
+    Private Sub mPD_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles mPD.PrintPage
+        Dim G As Graphics = e.Graphics
+        Dim bi As clsBIClass.clsBudgetItem
+        Dim PageItem As clsPrintInfo.clsPrintItem
+        Dim HeadY, x1, x2, x3, x4 As Single
+        Dim intLastPage As Integer
+
+        With mPD.DefaultPageSettings.PrinterSettings
+            If Not mbIsPaginated Then
+                If Not Paginate(G) Then
+                    e.HasMorePages = False
+                    Exit Sub
+                End If
+                mintPageNumber = If(.PrintRange = PrintRange.SomePages, .FromPage, 1)
+            Else
+                G.PageUnit = GraphicsUnit.Inch
+            End If
+            intLastPage = If(.PrintRange = PrintRange.SomePages, Math.Min(.ToPage, mintPageCount), mintPageCount)
+        End With
+        mSFCenter = DirectCast(mSF.Clone, StringFormat)
+        mSFCenter.Alignment = StringAlignment.Center
+
+        ' The headings sit in the 2.5 lines that Paginate leaves above the first item; on page one
+        ' they go below the summary.
+        HeadY = msngMarginTop - msngYOffset
+        If mintPageNumber = 1 Then
+            DrawBudgetSummary(G)
+            HeadY += msngBudgetSummaryOffset
+        End If
+        x1 = msngMarginLeft + msngDateWidth + msngGapWidth
+        x2 = x1 + msngTTWidth + msngGapWidth
+        x3 = x2 + msngAmountWidth + msngGapWidth
+        x4 = x3 + msngDescWidth + msngGapWidth
+        mHStartRect = New RectangleF(msngMarginLeft, HeadY, msngDateWidth, msngLineHeight)
+        mHEndRect = New RectangleF(msngMarginLeft, HeadY + msngLineHeight, msngDateWidth, msngLineHeight)
+        mHTTRect = New RectangleF(x1, HeadY, msngTTWidth, msngLineHeight)
+        mHDaysAfterRect = New RectangleF(x1, HeadY + msngLineHeight, msngTTWidth, msngLineHeight)
+        mHAmountRect = New RectangleF(x2, HeadY, msngAmountWidth, msngLineHeight)
+        mHFreqRect = New RectangleF(x2, HeadY + msngLineHeight, msngAmountWidth, msngLineHeight)
+        mHDescRect = New RectangleF(x3, HeadY, msngDescWidth, msngLineHeight)
+        mHCommRect = New RectangleF(x3, HeadY + msngLineHeight, msngCommentWidth, msngLineHeight)
+        mHFlagsRect = New RectangleF(x4, HeadY, msngFlagsWidth, msngLineHeight)
+        G.DrawString(Common.BICOLHEAD_START, mFontB, Brushes.Black, mHStartRect, mSF)
+        G.DrawString(Common.BICOLHEAD_END, mFontB, Brushes.Black, mHEndRect, mSF)
+        G.DrawString(Common.BICOLHEAD_TYPE, mFontB, Brushes.Black, mHTTRect, mSFCenter)
+        G.DrawString(Common.BICOLHEAD_DAYSAFTER, mFontB, Brushes.Black, mHDaysAfterRect, mSFCenter)
+        G.DrawString(Common.BICOLHEAD_AMOUNT, mFontB, Brushes.Black, mHAmountRect, mSFRight)
+        G.DrawString(Common.BICOLHEAD_HOWOFTEN, mFontB, Brushes.Black, mHFreqRect, mSFRight)
+        G.DrawString(Common.BICOLHEAD_DESCRIPTION, mFontB, Brushes.Black, mHDescRect, mSF)
+        G.DrawString(Common.BICOLHEAD_COMMENTS, mFontB, Brushes.Black, mHCommRect, mSF)
+        G.DrawString(Common.BICOLHEAD_FLAGSANDVARIABLE, mFontB, Brushes.Black, mHFlagsRect, mSF)
+
+        For i As Integer = 1 To mPages(mintPageNumber).PageItems.Count
+            PageItem = mPages(mintPageNumber).PageItems(i)
+            bi = BIs.Item(PageItem.ItemID)
+            If bi.Mode = Common.BIMODE.CATEGORY Then
+                G.DrawString(bi.Comments, mFontB, Brushes.Black, New RectangleF(msngMarginLeft, PageItem.Y, CSng(msngTextWidth), msngLineHeight * 1.25F), mSF)
+            Else
+                ' Amounts that are paid out print with a minus sign, as GetFlags does for the
+                ' variable amount.
+                G.DrawString(bi.StartDate, mFont, Brushes.Black, New RectangleF(msngMarginLeft, PageItem.Y, msngDateWidth, msngLineHeight), mSF)
+                G.DrawString(bi.EndDate, mFont, Brushes.Black, New RectangleF(msngMarginLeft, PageItem.Y + msngLineHeight, msngDateWidth, msngLineHeight), mSF)
+                G.DrawString(bi.TType, mFont, Brushes.Black, New RectangleF(x1, PageItem.Y, msngTTWidth, msngLineHeight), mSFCenter)
+                G.DrawString(CStr(bi.Offset), mFont, Brushes.Black, New RectangleF(x1, PageItem.Y + msngLineHeight, msngTTWidth, msngLineHeight), mSFCenter)
+                G.DrawString(If(bi.TType = "D", "", "-") & bi.Amount, mFont, Brushes.Black, New RectangleF(x2, PageItem.Y, msngAmountWidth, msngLineHeight), mSFRight)
+                G.DrawString(GetFreq(bi), mFont, Brushes.Black, New RectangleF(x2, PageItem.Y + msngLineHeight, msngAmountWidth, msngLineHeight), mSFRight)
+                G.DrawString(bi.Description, mFont, Brushes.Black, New RectangleF(x3, PageItem.Y, msngDescWidth, PageItem.DescriptionHeight), mSF)
+                G.DrawString(PageItem.Flags, mFont, Brushes.Black, New RectangleF(x4, PageItem.Y, msngFlagsWidth, PageItem.FlagsHeight), mSF)
+                If PageItem.CommHeight > 0 Then
+                    G.DrawString(bi.Comments, mFont, Brushes.Black, New RectangleF(x3, PageItem.CommY, msngCommentWidth, PageItem.CommHeight), mSF)
+                End If
+            End If
+        Next
+
+        G.DrawString("Page " & mintPageNumber, mFont, Brushes.Black, New RectangleF(msngMarginLeft, msngPaperHeight - msngMarginBottom, CSng(msngTextWidth), msngLineHeight), mSFCenter)
+        mintPageNumber += 1
+        e.HasMorePages = mintPageNumber <= intLastPage
+    End Sub
 
     Private Sub mPD_QueryPageSettings(ByVal sender As Object, ByVal e As System.Drawing.Printing.QueryPageSettingsEventArgs) Handles mPD.QueryPageSettings
     End Sub

@@ -326,7 +326,8 @@ Partial Public Class frmBudgetMDI
         'get the Page Setup data object and initialise the dialog
         If gSettings.ManagePrinterSetupsSeparately Then
             ' Account and SlaveAccount share the account setup and budgets use their own. When
-            ' setups are not managed separately, the account object serves every form.
+            ' setups are not managed separately, the account object serves every form, and the
+            ' budget setup is made the same object so that a budget prints with what was checked.
             Select Case Childform.FormType
                 Case "Account", "SlaveAccount"
                     pageSetupData = gSettings.AcntPageSetupData
@@ -335,6 +336,7 @@ Partial Public Class frmBudgetMDI
             End Select
         Else
             pageSetupData = gSettings.AcntPageSetupData
+            gSettings.BudgetPageSetupData = pageSetupData
         End If
         ' A missing setup, for example for a form type not listed above, is replaced by a fresh
         ' object. That object is stored only if the user confirms the dialog.
