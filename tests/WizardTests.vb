@@ -9,21 +9,26 @@ Public Class WizardTests
         Return String.Join(",", budget.BudgetItems.BIList.Select(Function(id) budget.BudgetItems.Item(CStr(id))).Select(Function(b) If(b.Mode = Common.BIMODE.CATEGORY, "#" & b.Comments, b.Description)))
     End Function
 
+    ''' <summary>Runs the New Budget Wizard with these categories ticked, saving later.</summary>
+    Private Shared Function NewBudgetFromWizard(ByVal ParamArray aszCategories() As String) As frmBudgetChild
+        Program.CloseChildren()
+        UI.Expect(Sub(f)
+                      Dim dlg As dlgNewBudgetWizard = CType(f, dlgNewBudgetWizard)
+                      For Each szCategory As String In aszCategories
+                          UI.FindAll(Of CheckBox)(dlg).Single(Function(c) c.Name = "chk" & szCategory).Checked = True
+                      Next
+                      dlg.optSaveLater.PerformClick()
+                      dlg.cmdCreateBudget.PerformClick()
+                  End Sub)
+        MDI.mnuNewBudgetWizard.PerformClick()
+        UI.Pump()
+        Return MDI.MdiChildren.OfType(Of frmBudgetChild)().Single()
+    End Function
+
     <Fact>
     Public Sub TheWizardsMakeABudgetAndPutALastWeekVariableItemInTheChosenCategory()
         UI.Run(Sub()
-                   Program.CloseChildren()
-                   UI.Expect(Sub(f)
-                                 Dim dlg As dlgNewBudgetWizard = CType(f, dlgNewBudgetWizard)
-                                 dlg.chkDeposits.Checked = True
-                                 dlg.chkRents.Checked = True
-                                 dlg.chkUtilities.Checked = True
-                                 dlg.optSaveLater.PerformClick()
-                                 dlg.cmdCreateBudget.PerformClick()
-                             End Sub)
-                   MDI.mnuNewBudgetWizard.PerformClick()
-                   UI.Pump()
-                   Dim budget As frmBudgetChild = MDI.MdiChildren.OfType(Of frmBudgetChild)().Single()
+                   Dim budget As frmBudgetChild = NewBudgetFromWizard("Deposits", "Rents", "Utilities")
                    Assert.Equal("#Deposits,#Rents,#Utilities", Categories(budget))
                    Dim wizard As dlgAddBIWizard = Application.OpenForms.OfType(Of dlgAddBIWizard)().Single()
                    ' a category inserted above the second one
@@ -114,19 +119,7 @@ Public Class WizardTests
     <Fact>
     Public Sub ItemsAddedInOneWizardSessionLandInTheirCategoriesAndARejectedAmountIsReportedOnce()
         UI.Run(Sub()
-                   Program.CloseChildren()
-                   UI.Expect(Sub(f)
-                                 Dim dlg As dlgNewBudgetWizard = CType(f, dlgNewBudgetWizard)
-                                 dlg.chkDeposits.Checked = True
-                                 dlg.chkInsurances.Checked = True
-                                 dlg.chkRents.Checked = True
-                                 dlg.chkUtilities.Checked = True
-                                 dlg.optSaveLater.PerformClick()
-                                 dlg.cmdCreateBudget.PerformClick()
-                             End Sub)
-                   MDI.mnuNewBudgetWizard.PerformClick()
-                   UI.Pump()
-                   Dim budget As frmBudgetChild = MDI.MdiChildren.OfType(Of frmBudgetChild)().Single()
+                   Dim budget As frmBudgetChild = NewBudgetFromWizard("Deposits", "Insurances", "Rents", "Utilities")
                    Dim wizard As dlgAddBIWizard = Application.OpenForms.OfType(Of dlgAddBIWizard)().Single()
                    AddWithWizard(wizard, "Deposits", "Paycheck", "abc", "1500.00")
                    AddWithWizard(wizard, "Rents", "Rent", "900.00")
