@@ -829,8 +829,8 @@ Public Class dlgFindReplace
     ''' <summary>
     ''' Each call does one step. If the selected row (or the computed start row) holds a match, one
     ''' occurrence (under Replace All, every occurrence in the row) is replaced there and the next
-    ''' matching row is selected. If the first match is in
-    ''' another row, that row is only selected. Returns True whenever a matching row was found.
+    ''' matching row is selected. If the first match is in another row, that row is only selected.
+    ''' Returns True whenever a matching row was found.
     ''' </summary>
     Private Function Replace(Optional ByVal ReplaceAllFlag As Boolean = False) As Boolean
         Dim ATs As clsATClass.clsAccountTransactions = Nothing
