@@ -22,10 +22,10 @@ Public Module HelpCommon
         ''' </summary>
         Dim mHelpKeyword As String
         ''' <summary>
-        ''' Only set when the navigator column is filled in. GetHelp passes it on only for records
+        ''' Topic unless the navigator column names another. GetHelp passes it on only for records
         ''' that also have a keyword.
         ''' </summary>
-        Dim mHelpNavigator As HelpNavigator
+        Dim mHelpNavigator As HelpNavigator = HelpNavigator.Topic
         ''' <summary>
         ''' BuildHelp stores a full path here, made by joining the startup folder and the file name
         ''' from the data row.

@@ -380,6 +380,7 @@ Public Class clsATClass
                 maszATList(intToRow) = objTemp
 
             End If
+            Return True
         End Function
 
         Public Function Remove(ByVal Key As String) As Boolean
@@ -721,11 +722,11 @@ Public Class clsATClass
 
 
                 ' Key layout: year, month and day each right-aligned in two characters, the type
-                ' marker, the amount with one leading space, then description, comments and the
+                ' marker, the amount right-aligned in twelve, then description, comments and the
                 ' 8-digit collection position. Example, month 3, day 7, a 12.50 deposit under
-                ' FIRST: year, " 3", " 7", " ", " 12.50", text, "00000002".
+                ' FIRST: year, " 3", " 7", " ", "       12.50", text, "00000002".
                 szTotTemp(0, i - 1) = szTemp(2) & Right(" " & szTemp(0), 2) _
-                    & Right(" " & szTemp(1), 2) & Q & Right(" " & obj.Amount, 8) _
+                    & Right(" " & szTemp(1), 2) & Q & Right(StrDup(12, " ") & obj.Amount, 12) _
                     & obj.Description & obj.Comments & Format(i, "00000000")
 
                 szTotTemp(1, i - 1) = obj.ID

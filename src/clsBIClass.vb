@@ -908,7 +908,7 @@ Public Class clsBIClass
                 Catch ex As Exception
                     'Let the user know what went wrong.
                     If gSettings.Trace Then Trace.WriteLine("ReadBIsFormat10:Catch: " & Err.Description)
-                    Err.Raise(1001, (ex.Message & vbCrLf & "Reading line: " & InputLine))
+                    Err.Raise(1001, "ReadBIsFormat10", ex.Message & vbCrLf & "Reading line: " & InputLine)
                 End Try
             Loop Until InputLine Is Nothing
             End Using
@@ -1358,10 +1358,12 @@ Public Class clsBIClass
                             Loop
                             dTry = dTry.AddDays(-7)
                         Else
-                            ' Adds as many weeks as dThis was past its month's first matching
-                            ' weekday. A date on day 16 gives Int(15/7) = 2, so a first Tuesday on
-                            ' the 6th becomes the third Tuesday on the 20th.
-                            For i = Int((dThis.Day - 1) / 7) To 1 Step -1
+                            ' Adds as many weeks as the item's start date was past its month's first
+                            ' matching weekday. A start on day 16 gives Int(15/7) = 2, so a first
+                            ' Tuesday on the 6th becomes the third Tuesday on the 20th. A fifth
+                            ' weekday stops at the month's last one where the month has no fifth.
+                            For i = Int((DateTime.Parse(BI.StartDate).Day - 1) / 7) To 1 Step -1
+                                If dTry.AddDays(7).Month <> mo Then Exit For
                                 dTry = dTry.AddDays(7)
                             Next i
                         End If

@@ -103,6 +103,7 @@ Public Class clsFindAndReplace
             End Get
             Set(ByVal value As String)
                 Me.mThisThing = value
+                ItemChanged()
             End Set
         End Property
 
@@ -251,6 +252,7 @@ Public Class clsFindAndReplace
 
         Public Sub ItemChanged()
             mbDirty = True
+            mbSortOK = False
         End Sub
 
         ''' <summary>

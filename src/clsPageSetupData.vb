@@ -348,6 +348,7 @@ Public Class clsPageSetupData
                 Exit For
             End If
         Next
+        clsFonts.Dispose()
         If bTest = False Then
             Return False
         End If

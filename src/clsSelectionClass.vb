@@ -93,13 +93,14 @@ Public Class clsSelectionClass
         ''' has no slashes, so indexes 0 to 2 always exist, and Val turns an empty or non-numeric
         ''' part into 0. With preference 0, "3/7/2021" gives "03072021"; with preference 1 it gives
         ''' "20210307", whose string order is the same as date order for month/day/year input; any
-        ''' other preference returns the raw text.
+        ''' other preference returns the raw text. A sort order given by the caller takes the place
+        ''' of the preference.
         ''' </summary>
-        Public Property SortableDate() As String
+        Public Property SortableDate(Optional ByVal SortOrder As Integer = -1) As String
             Get
                 Dim aszDate() As String
                 aszDate = Split(mszSortableDate & "//", "/")
-                Select Case gSettings.BISortPreference
+                Select Case If(SortOrder = -1, gSettings.BISortPreference, SortOrder)
                     Case 0
                         Return Format(Val(aszDate(0)), "00") & Format(Val(aszDate(1)), "00") & Format(Val(aszDate(2)), "0000")
                     Case 1
@@ -317,7 +318,7 @@ Public Class clsSelectionClass
                     Case SORT_ORDER.DATE_MMDDYYYY, SORT_ORDER.DATE_YYYYMMDD
                         ' The item ID is appended to the date key so items on the same date stay
                         ' distinct and keep creation order among themselves.
-                        aszTemp(0, intT - 1) = tmpSelection.SortableDate & Format(CInt(tmpSelection.ID), "00000000")
+                        aszTemp(0, intT - 1) = tmpSelection.SortableDate(tmpSortOrder) & Format(CInt(tmpSelection.ID), "00000000")
                         aszTemp(1, intT - 1) = tmpSelection.ID
                     Case SORT_ORDER.CATEGORY
                         aszTemp(0, intT - 1) = tmpSelection.Category & Format(CInt(tmpSelection.ID), "00000000")

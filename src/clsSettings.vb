@@ -84,9 +84,10 @@ Public Class clsSettings
             objFileStream = New System.IO.FileStream(SettingsFile(), System.IO.FileMode.Create, System.IO.FileAccess.Write)
             Try
                 objSerializer.Serialize(objFileStream, gSettings)
-                objFileStream.Close()
             Catch ex As Exception
                 DisplayMessage(Err(), "Error Saving Settings", MsgBoxStyle.Exclamation)
+            Finally
+                objFileStream.Close()
             End Try
         Catch ex As Exception
             DisplayMessage(Err(), "Error creating settings file: " & SettingsFile(), MsgBoxStyle.Exclamation)

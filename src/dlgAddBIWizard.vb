@@ -660,36 +660,37 @@ Public Class dlgAddBIWizard
     End Sub
 
     ''' <summary>
-    ''' Remembers the picked category by name for GetRow and btnDeleteCategory.
+    ''' Remembers the picked category by name for GetRow and btnDeleteCategory. A list emptied by
+    ''' GetCategories keeps the name remembered last.
     ''' </summary>
     Private Sub lstCategories_SelectedValueChanged(sender As Object, e As EventArgs) Handles lstCategories.SelectedValueChanged
-        If mbInitializing Then Return
+        If mbInitializing OrElse lstCategories.SelectedItem Is Nothing Then Return
         mszSelectedCategory = lstCategories.SelectedItem.ToString
     End Sub
 
     ''' <summary>
-    ''' Runs the comments text, not the category text, through a throwaway item's Comments setter
-    ''' and moves the caret left by however many characters the setter removed; with 10 characters,
-    ''' the caret at 10 and 2 removed, the caret ends at 8.
+    ''' Runs the category text through a throwaway item's Comments setter, where categories keep
+    ''' their name, and moves the caret left by however many characters the setter removed; with 10
+    ''' characters, the caret at 10 and 2 removed, the caret ends at 8.
     ''' </summary>
     Private Sub txtCategory_TextChanged(sender As Object, e As EventArgs) Handles txtCategory.TextChanged
         'Category text changed; Set up the text and recalibrate the SelectionStart
-        Dim SS As Integer = txtComments.SelectionStart
-        Dim Length As Integer = Len(txtComments.Text)
+        Dim SS As Integer = txtCategory.SelectionStart
+        Dim Length As Integer = Len(txtCategory.Text)
         Dim fakeBI As New clsBudgetItem(Nothing)
-        fakeBI.Comments = txtComments.Text
-        txtComments.Text = fakeBI.Comments
-        If Len(txtComments.Text) < Length Then
+        fakeBI.Comments = txtCategory.Text
+        txtCategory.Text = fakeBI.Comments
+        If Len(txtCategory.Text) < Length Then
             SS -= (Length - Len(fakeBI.Comments))
         End If
         If SS < 0 Then SS = 0
-        txtComments.SelectionStart = SS
+        txtCategory.SelectionStart = SS
     End Sub
 
     ''' <summary>
     ''' Leading spaces are stripped with LTrim before the item's setter sees the text. If the text
-    ''' got shorter, the caret moves back one place, so a space typed at the start leaves the caret
-    ''' at 0.
+    ''' got shorter, the caret moves back by the characters removed, so a space typed at the start
+    ''' leaves the caret at 0.
     ''' </summary>
     Private Sub txtComments_TextChanged(sender As Object, e As EventArgs) Handles txtComments.TextChanged
         If mbInitializing Then Return
@@ -699,7 +700,7 @@ Public Class dlgAddBIWizard
         txtComments.Text = BI.Comments
         EBI.Comments = BI.Comments
         If Len(txtComments.Text) < Length Then
-            SS -= 1
+            SS -= (Length - Len(txtComments.Text))
         End If
         If SS < 0 Then SS = 0
         txtComments.SelectionStart = SS
@@ -894,9 +895,10 @@ Public Class dlgAddBIWizard
                     End If
             End Select
             'Enable Variable Amount Only on Weekly Frequency with a multiplier of 1
-            If BI.FreqMultiplier = 1 Then
-                ' Variable Amount is allowed only with a multiplier of 1; any other value disables
-                ' and unchecks the box, whose handler then clears the week code and Amount2.
+            If BI.FreqMultiplier = 1 And BI.Frequency = "W" Then
+                ' Variable Amount is allowed only on a weekly item with a multiplier of 1; any other
+                ' value disables and unchecks the box, whose handler then clears the week code and
+                ' Amount2.
                 chkVariableAmount.Enabled = True
             Else
                 chkVariableAmount.Enabled = False
@@ -907,12 +909,11 @@ Public Class dlgAddBIWizard
     End Sub
 
     ''' <summary>
-    ''' Moves one tab forward through the nine tabs; this handler is also wired to btnCancel.Click,
-    ''' which Cancel_Button_Click handles too.
+    ''' Moves one tab forward through the nine tabs and stays on the last one.
     ''' </summary>
-    Private Sub cmdNext_Click(sender As Object, e As EventArgs) Handles cmdNext.Click, btnCancel.Click
+    Private Sub cmdNext_Click(sender As Object, e As EventArgs) Handles cmdNext.Click
         'Continue in creating the BI
-        If TC.SelectedIndex < TC.TabPages.Count Then
+        If TC.SelectedIndex < TC.TabPages.Count - 1 Then
             TC.SelectedIndex += 1
         End If
     End Sub

@@ -854,8 +854,8 @@ Public Class dlgEditBudgetItem
 
     ''' <summary>
     ''' Stores the chosen multiplier and updates the labels. Above 1 the frequency label turns
-    ''' plural, so 3 with Monthly reads "Months". A variable amount needs a multiplier of 1, so any
-    ''' other value disables and unchecks that box. That raises chkVariableAmount_CheckedChanged,
+    ''' plural, so 3 with Monthly reads "Months". A variable amount needs a weekly item with a
+    ''' multiplier of 1, so any other value disables and unchecks that box. That raises chkVariableAmount_CheckedChanged,
     ''' which clears the week and Amount2. No selection compares equal to "" and skips all of this.
     ''' </summary>
     Private Sub cboInterval_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMultiplier.SelectedValueChanged
@@ -903,7 +903,7 @@ Public Class dlgEditBudgetItem
 
             ' BI.FreqMultiplier is read back after being set from the string, so this test follows
             ' whatever value the item kept.
-            If BI.FreqMultiplier = 1 Then
+            If BI.FreqMultiplier = 1 And BI.Frequency = "W" Then
                 chkVariableAmount.Enabled = True
             Else
                 chkVariableAmount.Enabled = False
@@ -917,6 +917,7 @@ Public Class dlgEditBudgetItem
     ''' Tells whether a month/day/year date lies in the final seven days of its month. "2/23/2024"
     ''' falls in a leap year, 29 - 23 = 6, so True. "2/21/2023" gives 28 - 21 = 7, so False.
     ''' chkSameWeekAndDay_Click uses it to allow the last-week option only for such start dates.
+    ''' A part that is not a number counts as 0, so text that is no such date gives False.
     ''' </summary>
     Private Function IsLastWeekOfMonth(ByVal szDate As String) As Boolean
 
@@ -929,9 +930,9 @@ Public Class dlgEditBudgetItem
         ' The two extra slashes make sure indexes 0 to 2 exist even when the date has fewer parts.
         avszTemp = Split(szDate & "//", "/")
 
-        iMonth = Trim(avszTemp(0))
-        iDay = Trim(avszTemp(1))
-        iYear = Trim(avszTemp(2))
+        iMonth = Val(Trim(avszTemp(0)))
+        iDay = Val(Trim(avszTemp(1)))
+        iYear = Val(Trim(avszTemp(2)))
 
         bIsLeapYear = False
 
@@ -1259,7 +1260,7 @@ Public Class dlgEditBudgetItem
     ''' <summary>
     ''' A one-time item has no interval, so the multiplier is reset to "1" and disabled, and the end
     ''' date is cleared. When that reset actually changes the selection,
-    ''' cboInterval_SelectedValueChanged also runs, stores 1 and enables the variable-amount box.
+    ''' cboInterval_SelectedValueChanged also runs, stores 1 and keeps the variable-amount box off.
     ''' </summary>
     Private Sub optOnce_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optOnce.CheckedChanged
         If mbInitializing Then Exit Sub
@@ -1309,10 +1310,11 @@ Public Class dlgEditBudgetItem
 
 
     ''' <summary>
-    ''' Handles Click, so it runs only on user choice. It enables the code box and moves focus
-    ''' there; BI.TType is set once a code is typed.
+    ''' Runs when Other is picked or left. Picked, it enables the code box and moves focus there;
+    ''' BI.TType is set once a code is typed. Left for a standard type, the box is cleared and
+    ''' disabled, and the standard button's Click then stores its type.
     ''' </summary>
-    Private Sub optOther_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles optOther.Click
+    Private Sub optOther_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles optOther.CheckedChanged
         If mbInitializing Then Exit Sub
         If optOther.Checked Then
             txtOtherType.Enabled = True

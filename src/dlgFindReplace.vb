@@ -313,12 +313,12 @@ Public Class dlgFindReplace
     Private Sub btnRelace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceReplace.Click
         SaveValues()
         Replace()
-        mMDIChild.UpdateDisplay()
+        If mMDIChild IsNot Nothing Then mMDIChild.UpdateDisplay()
     End Sub
     Private Sub btnReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceReplaceAll.Click
         SaveValues()
         ReplaceAll()
-        mMDIChild.UpdateDisplay()
+        If mMDIChild IsNot Nothing Then mMDIChild.UpdateDisplay()
     End Sub
     Private Sub chkReplaceCaseSensitive_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkReplaceCaseSensitive.CheckedChanged
         Select Case mszFormType
@@ -731,10 +731,12 @@ Public Class dlgFindReplace
     ''' <summary>
     ''' Circular scan over account rows that returns the first matching display row, or -1. For
     ''' example, with Count 5 and StartRow 3 it tests 4, 0, 1 and 2, then returns -1 on reaching row
-    ''' 3 again. Row 3 itself is tested first only when SearchStartRow is set.
+    ''' 3 again. Row 3 itself is tested first only when SearchStartRow is set. A StartRow of -1, left
+    ''' by GetStartRow when every row is hidden, returns -1 at once; so does FindBIText.
     ''' </summary>
     Private Function FindATText(ByVal StartRow As Integer, ByVal SearchStartRow As Boolean, ByVal ATs As clsATClass.clsAccountTransactions) As Integer
         Dim iRow As Integer = StartRow
+        If StartRow = -1 Then Return -1
         If SearchStartRow Then
             If CheckATRow(iRow, ATs) Then Return StartRow
         End If
@@ -772,6 +774,7 @@ Public Class dlgFindReplace
     ''' </summary>
     Private Function FindBIText(ByVal StartRow As Integer, ByVal SearchStartRow As Boolean, ByVal BIs As clsBIClass.clsBudgetItems) As Integer
         Dim iRow As Integer = StartRow
+        If StartRow = -1 Then Return -1
         If SearchStartRow Then
             If CheckBIRow(StartRow, BIs) Then Return StartRow
         End If
@@ -819,8 +822,8 @@ Public Class dlgFindReplace
                         Next
                 End Select
                 ' When every row is hidden there is nothing to search, so the method returns at
-                ' once.
-                If bFoundNotHidden = False Then Exit Sub
+                ' once with a start row of -1, which the searches take as no match.
+                If bFoundNotHidden = False Then StartRow = -1 : Exit Sub
             ElseIf Not mMDIChild.HideOld Then
                 StartRow = 0
             End If

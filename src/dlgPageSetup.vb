@@ -84,6 +84,8 @@ Public Class dlgPageSetup
         mPD.PaperSize = mPD.Papers(cboPaper.SelectedIndex)
         If mPD.PrinterName <> "" Then
             mPaS.PrinterSettings.PrinterName = mPD.PrinterName
+            ' The minimums are those of the chosen paper, not of the printer's default one.
+            mPaS.PaperSize = mPD.PaperSize
             ' PrintableArea and PaperSize are in hundredths of an inch, and the spinners are in
             ' inches. For example, a Left of 25 gives a minimum of 0.25, and a Width of 850 with a
             ' Right of 825 gives a right minimum of 0.25. A printer that reports an empty printable
@@ -141,8 +143,10 @@ Public Class dlgPageSetup
 
         Catch
             ' After the message, execution continues below, and the minimums are still
-            ' recalculated for whatever printer mPrS holds.
+            ' recalculated for whatever printer mPrS holds. The flag is lowered again so later
+            ' edits reach the page data.
             Common.DisplayMessage(Err, "Error setting paper values", MsgBoxStyle.Exclamation)
+            mbInitializing = False
         End Try
 
         ' A new PageSettings bound to the new printer, so PrintableArea reflects that device and
@@ -300,6 +304,7 @@ Public Class dlgPageSetup
             If strFontName = mPD.FontName Then iIndex = i
             cboFontName.Items.Add(strFontName)
         Next
+        aInstalledFonts.Dispose()
         If iIndex <> -1 Then cboFontName.SelectedIndex = iIndex
 
 
@@ -324,7 +329,7 @@ Public Class dlgPageSetup
         End If
 
         ' The values are set before the minimums. A later minimum above a value raises it on
-        ' screen, but mPD is not updated while the flag is set.
+        ' screen, and the raised values are then copied into mPD, which OK saves.
         nudBottomMargin.Value = mPD.BottomMargin
         nudLeftMargin.Value = mPD.LeftMargin
         nudRightMargin.Value = mPD.RightMargin
@@ -341,6 +346,10 @@ Public Class dlgPageSetup
 
             nudRightMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Width - mPaS.PrintableArea.Right) / 100)
             nudBottomMargin.Minimum = If(mPaS.PrintableArea.IsEmpty, 0, (mPaS.PaperSize.Height - mPaS.PrintableArea.Bottom) / 100)
+            mPD.BottomMargin = nudBottomMargin.Value
+            mPD.LeftMargin = nudLeftMargin.Value
+            mPD.RightMargin = nudRightMargin.Value
+            mPD.TopMargin = nudTopMargin.Value
         End If
 
         Application.DoEvents()

@@ -79,13 +79,14 @@ Public Class dlgPickDate
                     szMonth = Month(Now)
                 End If
             End If
-            ' A blank day is parsed as the 1st so the calendar still gets a real date.
+            ' A blank day is parsed as the 1st so the calendar still gets a real date. The text is
+            ' month/day/year whatever the system's date order, so it is read that way.
             Try
                 If szDay = "" Then
-                    dtWork = Date.Parse(szMonth & "/1/" & szYear)
+                    dtWork = Date.Parse(szMonth & "/1/" & szYear, Globalization.CultureInfo.InvariantCulture)
                     dtWork = dtWork.Date
                 Else
-                    dtWork = Date.Parse(szMonth & "/" & szDay & "/" & szYear)
+                    dtWork = Date.Parse(szMonth & "/" & szDay & "/" & szYear, Globalization.CultureInfo.InvariantCulture)
                     dtWork = dtWork.Date
                 End If
             Catch
@@ -187,14 +188,15 @@ Public Class dlgPickDate
         Dim szDay As String
         Dim szMonth As String
         Dim szYear As String
-        ' With No Day ticked the calendar is hidden, so month and year come from the lists;
-        ' otherwise all three come from the calendar.
+        ' With No Day ticked the calendar is hidden, so the month comes from its list; the year
+        ' comes from the calendar, which the year list moves, so a year outside the list is kept.
+        ' Otherwise all three come from the calendar.
         If chkNoDay.Checked Then
             ' The month and day parts carry their own trailing slash, so leaving the day empty
             ' yields "3/2024" and not "3//2024".
             szMonth = CInt(cboMonth.SelectedIndex) + 1 & "/"
             szDay = ""
-            szYear = cboYear.SelectedItem
+            szYear = MonthCalendar1.SelectionRange.Start.Year.ToString()
         Else
             szMonth = MonthCalendar1.SelectionRange.Start.Month.ToString() & "/"
             szDay = MonthCalendar1.SelectionRange.Start.Day.ToString() & "/"
@@ -260,10 +262,11 @@ Public Class dlgPickDate
         szYear = MonthCalendar1.SelectionRange.Start.Year.ToString()
         mszPD = szMonth & "/" & szDay & "/" & szYear
         ' A day past the month's end fails to parse, so the day steps down until it fits: moving
-        ' 31 March 2023 to February tries 31, 30, 29 and settles on 28.
+        ' 31 March 2023 to February tries 31, 30, 29 and settles on 28. The text is read as
+        ' month/day/year whatever the system's date order.
         Do
             Try
-                MonthCalendar1.SetDate(Date.Parse(mszPD))
+                MonthCalendar1.SetDate(Date.Parse(mszPD, Globalization.CultureInfo.InvariantCulture))
                 bOK = True
             Catch
                 szDay = CInt(szDay) - 1

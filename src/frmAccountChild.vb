@@ -963,6 +963,8 @@ Public Class frmAccountChild : Implements IChildForm
                 Select Case MsgBox("Save " & FormName & " before closing?", MsgBoxStyle.YesNoCancel, "Budget Planner")
                     Case MsgBoxResult.Yes
                         frmParent.SaveFile(Me, False)
+                        ' A save that failed or was cancelled keeps the window open.
+                        If IsDirty Then e.Cancel = True
                     Case MsgBoxResult.No
                         mbCloseWithoutSaving = True
                     Case MsgBoxResult.Cancel
@@ -1227,7 +1229,7 @@ Public Class frmAccountChild : Implements IChildForm
             .AllowUserToResizeColumns = True
             .AllowDrop = False
             .AllowUserToResizeRows = False
-            .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.Fill)
+            .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             .BackgroundColor = Color.White
             .BorderStyle = BorderStyle.None
             .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
@@ -1844,6 +1846,10 @@ Public Class frmAccountChild : Implements IChildForm
     ''' Like CopyToEnd, but deletes from the lowest selected row to the end.
     ''' </summary>
     Public Sub DeleteToEnd() Implements IChildForm.DeleteToEnd
+        If mSelections.Count = 0 Then
+            Common.DisplayMessage(Nothing, "Nothing selected", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         mSelections.SortSelections(Common.SORT_ORDER.ROW)
         SelectToEnd(mSelections.SortedThings(1).Row)
         Call DeleteSelection()
@@ -1906,11 +1912,14 @@ Public Class frmAccountChild : Implements IChildForm
     Public Function GetPageCount() As Integer Implements IChildForm.GetPageCount
         GetFonts()
         mPD = Common.GetPageSettings(Common.gSettings.AcntPageSetupData)
-        If Paginate(Me.CreateGraphics()) Then
+        Dim G As Graphics = Me.CreateGraphics()
+        If Paginate(G) Then
             mPD.Dispose()
+            G.Dispose()
             Return mintPageCount
         Else
             mPD.Dispose()
+            G.Dispose()
             Return 0
         End If
     End Function
@@ -1929,12 +1938,16 @@ Public Class frmAccountChild : Implements IChildForm
             Common.gSettings.HideOldTransactions = mbHideOld
             If mbHideOld Then
                 Dim AA As clsATClass.clsAccountTransaction
+                ' The list is held while old rows are deselected, so no deselection rebuilds it
+                ' and finds another old row still selected.
+                mbUpdatingSelectionList = True
                 For intRow = mSelections.Count To 1 Step -1
                     AA = ATs(mSelections(intRow).RowID)
                     If AA.Old Then
                         DGV.Rows(mSelections(intRow).Row).Selected = False
                     End If
                 Next
+                mbUpdatingSelectionList = False
                 If mszFormType = "Account" Then
                     lblOldHidden.Visible = True
                 End If
@@ -1978,7 +1991,7 @@ Public Class frmAccountChild : Implements IChildForm
     ''' <summary>
     ''' Moves the transaction under the first selected cell down one place in the collection. It
     ''' then selects the same column in the new row and redisplays, so the moved item stays
-    ''' selected.
+    ''' selected. The last row has no place below it and stays where it is.
     ''' </summary>
     Public Sub MoveDown() Implements IChildForm.MoveDown
         Dim intCol As Integer
@@ -1990,7 +2003,7 @@ Public Class frmAccountChild : Implements IChildForm
             Common.DisplayMessage(Nothing, "No cell selected", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        ATs.MoveItem(intRow, intRow + 1)
+        If Not ATs.MoveItem(intRow, intRow + 1) Then Exit Sub
         DGV.ClearSelection()
         DGV.Item(intCol, intRow + 1).Selected = True
         UpdateDisplay()
@@ -2008,7 +2021,7 @@ Public Class frmAccountChild : Implements IChildForm
             Common.DisplayMessage(Nothing, "No cell selected", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        ATs.MoveItem(intRow, intRow - 1)
+        If Not ATs.MoveItem(intRow, intRow - 1) Then Exit Sub
         DGV.ClearSelection()
         DGV.Item(intCol, intRow - 1).Selected = True
         UpdateDisplay()

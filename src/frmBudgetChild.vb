@@ -141,6 +141,7 @@ Partial Public Class frmBudgetChild
             dlg.ShowDialog()
             If dlg.DialogResult = Windows.Forms.DialogResult.Cancel Then
                 BIs.Remove(C.ID)
+                dlg.Dispose()
                 Exit Sub
             End If
             C.Mode = Common.BIMODE.CATEGORY
@@ -187,6 +188,7 @@ Partial Public Class frmBudgetChild
             ' not stay in the list.
             If dlg.DialogResult = Windows.Forms.DialogResult.Cancel Then
                 BIs.Remove(C.ID)
+                dlg.Dispose()
                 Exit Sub
             End If
             dlg.Dispose()
@@ -343,11 +345,12 @@ Partial Public Class frmBudgetChild
             Dim sourceControl, EBISC, ECSC As Control
             Dim SourceTextBox As TextBox
             Dim DestTextBox As TextBox
-            ' Either dialog field can be Nothing. The Catch turns the resulting error into two
-            ' Nothing controls, which lead to the "Nothing to copy" message below.
+            ' Either dialog field can be Nothing, and then gives no control. Any other error is
+            ' turned by the Catch into two Nothing controls, which lead to the "Nothing to copy"
+            ' message below.
             Try
-                EBISC = Me.mEBI.ActveCntrl
-                ECSC = Me.mEC.ActiveControl
+                EBISC = Me.mEBI?.ActveCntrl
+                ECSC = Me.mEC?.ActiveControl
             Catch
                 EBISC = Nothing
                 ECSC = Nothing
@@ -466,8 +469,8 @@ Partial Public Class frmBudgetChild
             Dim SourceTextBox As TextBox
             Dim DestTextBox As TextBox
             Try
-                EBISC = Me.mEBI.ActveCntrl
-                ECSC = Me.mEC.ActiveControl
+                EBISC = Me.mEBI?.ActveCntrl
+                ECSC = Me.mEC?.ActiveControl
             Catch
                 EBISC = Nothing
                 ECSC = Nothing
@@ -665,16 +668,19 @@ Partial Public Class frmBudgetChild
     ''' <summary>
     ''' Lays out the pages on a screen Graphics from CreateGraphics, using the saved page setup. It
     ''' returns the count Paginate leaves in mintPageCount, or 0 when layout fails. The
-    ''' PrintDocument is disposed on both paths.
+    ''' PrintDocument and the Graphics are disposed on both paths.
     ''' </summary>
     Public Function GetPageCount() As Integer Implements MelsaTro.IChildForm.GetPageCount
         Me.GetFonts()
         mPD = Common.GetPageSettings(Common.gSettings.BudgetPageSetupData)
-        If Paginate(CreateGraphics()) Then
+        Dim G As Graphics = CreateGraphics()
+        If Paginate(G) Then
             mPD.Dispose()
+            G.Dispose()
             Return mintPageCount
         Else
             mPD.Dispose()
+            G.Dispose()
             Return 0
         End If
     End Function
@@ -728,6 +734,7 @@ Partial Public Class frmBudgetChild
             dlg.ShowDialog()
             If dlg.DialogResult = Windows.Forms.DialogResult.Cancel Then
                 BIs.Remove(C.ID)
+                dlg.Dispose()
                 Exit Sub
             End If
             dlg.Dispose()
@@ -887,8 +894,8 @@ Partial Public Class frmBudgetChild
             Dim SourceTextBox As TextBox
             Dim DestTextBox As TextBox
             Try
-                EBISC = Me.mEBI.ActveCntrl
-                ECSC = Me.mEC.ActiveControl
+                EBISC = Me.mEBI?.ActveCntrl
+                ECSC = Me.mEC?.ActiveControl
             Catch
                 EBISC = Nothing
                 ECSC = Nothing
@@ -1055,8 +1062,8 @@ Partial Public Class frmBudgetChild
         Me.UpdateDGVSelectionList()
         'Check to see whether text box is selected in DGV. If so, that is what's selected
         If Me.mbEditing Then
-            EBISC = Me.mEBI.ActveCntrl
-            ECSC = Me.mEC.ActiveControl
+            EBISC = Me.mEBI?.ActveCntrl
+            ECSC = Me.mEC?.ActiveControl
             If EBISC IsNot Nothing Then
                 If TypeOf (EBISC) Is TextBox Then
                     Return Common.SELECTED_ITEM_STATUS.TEXT_BOX
@@ -1609,7 +1616,8 @@ Partial Public Class frmBudgetChild
 
     ''' <summary>
     ''' Rebuilds mSelections from DGV.SelectedRows. Each entry stores the row index, the matching ID
-    ''' from BIs.BIList, and the item's start date for date sorting. SelectedRows need not be in row
+    ''' from BIs.BIList, the item's start date for date sorting, and the current cell's column,
+    ''' which the edit dialog starts on. SelectedRows need not be in row
     ''' order, so callers sort the list before walking it.
     ''' </summary>
     Private Sub UpdateDGVSelectionList()
@@ -1623,6 +1631,7 @@ Partial Public Class frmBudgetChild
                 S.SortableDate = BIs.Item(BIs.BIList(j)).StartDate
                 S.RowID = BIs.BIList(j)
                 S.Row = j
+                S.Column = Math.Max(DGV.CurrentCellAddress.X, 0)
             Next
         End If
     End Sub
@@ -1848,6 +1857,8 @@ Partial Public Class frmBudgetChild
                     Select Case MsgBox("Save " & Me.FormName & " before closing?", MsgBoxStyle.YesNoCancel, "Budget Planner")
                         Case MsgBoxResult.Yes
                             MDI.SaveFile(Me, False)
+                            ' A save that failed or was cancelled keeps the window open.
+                            If Me.IsDirty Then e.Cancel = True
                         Case MsgBoxResult.No
                             mbCloseWithoutSaving = True
                         Case MsgBoxResult.Cancel
@@ -2015,7 +2026,7 @@ Partial Public Class frmBudgetChild
             .AllowUserToResizeColumns = True
             .AllowDrop = False
             .AllowUserToResizeRows = False
-            .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.Fill)
+            .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             .BackgroundColor = Color.White
             .BorderStyle = BorderStyle.None
             .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
@@ -2281,9 +2292,11 @@ Partial Public Class frmBudgetChild
                 ActualArea.Y += (DGV.Rows(e.RowIndex).Height - TextBoundaries.Height) / 2
                 e.Graphics.DrawString(szText, thisFont, AreaBrush, ActualArea)
                 e.Graphics.SetClip(ClipBounds)
+                If thisFont IsNot RowFont Then thisFont.Dispose()
             Finally
                 AreaBrush.Dispose()
                 DrawingBrush.Dispose()
+                CategoryForeBrush.Dispose()
             End Try
         End If
     End Sub
@@ -2311,7 +2324,7 @@ Partial Public Class frmBudgetChild
     ''' </summary>
     Private Sub cmdStartDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStartDate.Click
         Dim D1, D2 As Date
-        Dim dlg As New dlgPickDate
+        Dim dlg As dlgPickDate
         If Me.mbInDesignMode Then Exit Sub
         Common.Status("Edit Start Date")
         Dim EO As ErrObject
@@ -2371,7 +2384,8 @@ Partial Public Class frmBudgetChild
 
     ''' <summary>
     ''' A value accepted by StartingBalance_Valid goes to the transaction list and to the backup, and
-    ''' a changed value marks the budget changed; otherwise focus is sent back to the box.
+    ''' a changed value marks the budget changed; otherwise the validation is cancelled, so focus
+    ''' stays in the box.
     ''' </summary>
     Private Sub txtStartingBalance_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStartingBalance.Validating
         If BIs.ATs.StartingBalance_Valid(txtStartingBalance.Text) Then
@@ -2380,7 +2394,7 @@ Partial Public Class frmBudgetChild
             If BIs.ATs.StartingBalance <> szOldBalance Then BIs.ItemChanged(True)
             Me.mszStartingBalanceBackup = Me.BIs.ATs.StartingBalance
         Else
-            txtStartingBalance.Focus()
+            e.Cancel = True
         End If
     End Sub
 

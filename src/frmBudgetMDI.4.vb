@@ -381,6 +381,8 @@ Partial Public Class frmBudgetMDI
             ' False result.
             DisplayMessage(Err, "Error displaying Page Setup dialog", MsgBoxStyle.Critical)
             Return False
+        Finally
+            dlgPageSetup.Dispose()
         End Try
 
     End Function
@@ -390,8 +392,9 @@ Partial Public Class frmBudgetMDI
 #Region "File Handling"
 
     ''' <summary>
-    ''' Returns False only when the user picks Cancel at the save prompt; every other path closes
-    ''' the form and returns True. Because ThisForm is ByRef, the caller's variable is set to
+    ''' Returns False when the user picks Cancel at the save prompt, or picks Yes and the form is
+    ''' still unsaved afterwards (the save failed or its Save As was cancelled); every other path
+    ''' closes the form and returns True. Because ThisForm is ByRef, the caller's variable is set to
     ''' Nothing. Without AskNoQuestions a SlaveAccount is not closed and True is reported; with
     ''' AskNoQuestions no prompt is shown and the form is closed whatever its state.
     ''' </summary>
@@ -409,6 +412,7 @@ Partial Public Class frmBudgetMDI
                 Select Case MsgBox(szMessage, MsgBoxStyle.YesNoCancel, "Budget Planner")
                     Case MsgBoxResult.Yes
                         SaveFile(ThisForm)
+                        If ThisForm.IsDirty Then Return False
                     Case MsgBoxResult.Cancel
                         Return False
                     Case MsgBoxResult.No
@@ -518,10 +522,11 @@ Partial Public Class frmBudgetMDI
             End Try
 
         Catch Ex As Exception
-            Err.Raise(1002, "CreateNewChildForm", "Error creating new child form" & vbNewLine & Ex.Message)
+            ' The half-built child is closed before the error goes back to the caller.
             If Not Childform Is Nothing Then
                 CloseChildForm(Childform, True)
             End If
+            Err.Raise(1002, "CreateNewChildForm", "Error creating new child form" & vbNewLine & Ex.Message)
         End Try
 
         Return Nothing
@@ -603,7 +608,7 @@ Partial Public Class frmBudgetMDI
         SaveInitialDirectory(szFilename)
         Try
 
-            Select Case IO.Path.GetExtension(szFilename)
+            Select Case LCase(IO.Path.GetExtension(szFilename))
                 Case ".bud"
                     FormType = "Budget"
                 Case ".acnt"
@@ -698,9 +703,9 @@ Partial Public Class frmBudgetMDI
 
     ''' <summary>
     ''' Saves to the form's current file, or asks for a name when SaveAs is set or the form has no
-    ''' file yet. Cancelling the dialog, or choosing a name already open for this form type,
-    ''' abandons the save silently or with a message. If SaveItems throws, the previous FileName is
-    ''' put back.
+    ''' file yet. Cancelling the dialog, or choosing a name already open in another form of this
+    ''' type, abandons the save silently or with a message. If SaveItems throws, the error is shown
+    ''' and the previous FileName is put back.
     ''' </summary>
     Friend Sub SaveFile(ByRef ThisForm As IChildForm, Optional ByVal SaveAs As Boolean = False)
 
@@ -721,7 +726,7 @@ Partial Public Class frmBudgetMDI
                 Exit Sub
             End If
             ThisFormName = Path.GetFileNameWithoutExtension(ThisFileName)
-            If MDIChildExists(ThisForm.FormType, ThisFormName) Then
+            If MDIChildExists(ThisForm.FormType, ThisFormName) AndAlso mExistingChildForm IsNot ThisForm Then
                 DisplayMessage(Nothing, "A file with the name " & ThisFormName & " is already open", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -749,6 +754,7 @@ Partial Public Class frmBudgetMDI
 
             Catch Ex As Exception
                 Status("File not saved - Ready")
+                DisplayMessage(Err, "File not saved: " & ThisFileName, MsgBoxStyle.Exclamation)
                 ThisForm.FileName = PrevFileName
             End Try
 

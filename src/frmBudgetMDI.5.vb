@@ -199,8 +199,10 @@ Partial Public Class frmBudgetMDI
         If ActiveMdiChild Is Nothing Then Return
         Try
             ' The mode is set on the shared gFindAndReplace object before the dialog is created. A
-            ' new dialog is built on every click and shown modeless with this form as owner.
+            ' new dialog is built on every click and shown modeless with this form as owner; the
+            ' one it replaces is closed.
             gFindAndReplace.Mode = FRMode.FIND
+            If FandR IsNot Nothing Then FandR.Close() : FandR.Dispose()
             FandR = New dlgFindReplace
             FandR.Show(Me)
         Catch

@@ -28,10 +28,10 @@ Partial Public Class frmBudgetMDI
         Dim PSD As clsPageSetupData = Nothing
         Dim D As New PrintDialog
 
-        If ActiveMdiChild Is Nothing Then Return
+        If ActiveMdiChild Is Nothing Then D.Dispose() : PD.Dispose() : Return
         Childform = ActiveMdiChild
         ' A False result ends printing at once.
-        If Not CheckPageSetup(False) Then Return ' Cancel
+        If Not CheckPageSetup(False) Then D.Dispose() : PD.Dispose() : Return ' Cancel
         ' The selection state and page count are read before the dialog opens, so its options
         ' match the child's contents.
         Dim SelStatus As SELECTED_ITEM_STATUS = Childform.SelectedItemStatus
@@ -113,9 +113,11 @@ Partial Public Class frmBudgetMDI
 
         End If
 
-        ' The dialog is disposed on every path, whether or not the user clicked OK.
+        ' The dialog and its document are disposed on every path, whether or not the user clicked
+        ' OK.
         D.Dispose()
         D = Nothing
+        PD.Dispose()
         Status("")
 
     End Sub
@@ -127,7 +129,9 @@ Partial Public Class frmBudgetMDI
             ' The mode is set before the dialog is made, so it is already REPLACE when the dialog
             ' is created and shown.
             gFindAndReplace.Mode = FRMode.REPLACE
-            ' A new dialog is made on each click and replaces the one FandR held before.
+            ' A new dialog is made on each click and replaces the one FandR held before, which is
+            ' closed.
+            If FandR IsNot Nothing Then FandR.Close() : FandR.Dispose()
             FandR = New dlgFindReplace
             FandR.Show(Me)
         Catch

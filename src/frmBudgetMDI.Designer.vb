@@ -446,7 +446,7 @@ Partial Class frmBudgetMDI
         Me.mnuMoveDown.ShortcutKeyDisplayString = ""
         Me.mnuMoveDown.ShowShortcutKeys = False
         Me.mnuMoveDown.Size = New System.Drawing.Size(192, 22)
-        Me.mnuMoveDown.Text = "&Move Dow&n"
+        Me.mnuMoveDown.Text = "Move Dow&n"
         Me.mnuMoveDown.ToolTipText = "Move Item Down"
         '
         'tssFindReplaceMenu

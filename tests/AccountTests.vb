@@ -46,6 +46,12 @@ Public Class AccountTests
                    MDI.mnuHideOld.PerformClick()
                    UI.Pump()
                    Assert.Equal("Paycheck,Rent,Groceries,Next year", Column(account, 2, True))
+                   ' with both old rows selected, hiding stays on
+                   BudgetTests.SelectRows(account.DGV, 0, 1)
+                   MDI.mnuHideOld.PerformClick()
+                   UI.Pump()
+                   Assert.Equal("Groceries,Next year", Column(account, 2, True))
+                   MDI.mnuHideOld.PerformClick()
                    Program.CloseChildren()
                End Sub)
     End Sub

@@ -176,4 +176,26 @@ Public Class BudgetJobTests
                    Assert.StartsWith("# ", File.ReadAllLines(Path.Combine(Program.Work, "close.bud"))(4))
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ABudgetWhoseSaveFailsOrWhoseSaveAsIsCancelledAtTheClosePromptStaysOpen()
+        UI.Run(Sub()
+                   Dim budget As frmBudgetChild = BudgetTests.OpenBudget("unsaved.bud", BudgetTests.SampleLines)
+                   budget.FileName = Path.Combine(Program.Work, "no such folder", "unsaved.bud")
+                   BudgetTests.SelectRows(budget.DGV, 3)
+                   MDI.mnuDisableItems.PerformClick()
+                   UI.Press("Yes")
+                   MDI.mnuClose.PerformClick()
+                   UI.Pump()
+                   Assert.Contains(UI.Seen, Function(s) s.Contains("Error saving file"))
+                   Assert.Contains(budget, MDI.MdiChildren)
+                   Program.CloseChildren()
+                   budget = ExitCancelTests.ChangedBudget()
+                   UI.Press("Yes")
+                   MDI.mnuClose.PerformClick()
+                   UI.Pump()
+                   Assert.Contains(budget, MDI.MdiChildren)
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
 End Class

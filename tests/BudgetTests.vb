@@ -66,6 +66,17 @@ Public Class BudgetTests
     End Sub
 
     <Fact>
+    Public Sub AMonthlyItemOnTheFifthWeekdayTakesTheLastSuchWeekdayInShorterMonths()
+        UI.Run(Sub()
+                   Dim budget As frmBudgetChild = OpenBudget("fifth.bud", "1.0" & vbTab & "01/01/2025" & vbTab & "06/30/2025" & vbTab & "1000.00",
+                       "01/29/2025" & vbTab & vbTab & "B" & vbTab & "Club dues" & vbTab & "20.00" & vbTab & "M/D")
+                   Dim ATs As clsATClass.clsAccountTransactions = Slave(budget).AccountTransactions
+                   Assert.Equal("1/29,2/26,3/26,4/30,5/28,6/25", String.Join(",", Enumerable.Range(1, ATs.Count).Select(Function(i) CDate(ATs(i).TransactionDate).ToString("M/d"))))
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ThreeRowsMovedDownTogetherStaySelected()
         UI.Run(Sub()
                    Dim budget As frmBudgetChild = OpenBudget("move.bud", SampleLines)
@@ -175,6 +186,24 @@ Public Class BudgetTests
                    Assert.Contains(UI.Seen, Function(s) s.Contains("Cannot read"))
                    Assert.DoesNotContain(UI.Seen, Function(s) s.Contains("Save"))
                    Assert.Contains(File.ReadAllLines(Path.Combine(Program.Work, "bad.bud")), Function(l) l.Contains("Bad" & vbTab & "abc"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheDatePickerReadsMonthDayYearUnderADayFirstCulture()
+        UI.Run(Sub()
+                   Dim saved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                   Dim dlg As New dlgPickDate
+                   Try
+                       Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                       dlg.PickedDate = "1/15/2025"
+                       Assert.Equal("1/15/2025", dlg.PickedDate)
+                       dlg.cboMonth.SelectedIndex = 2
+                       Assert.Equal("3/15/2025", dlg.PickedDate)
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = saved
+                       dlg.Dispose()
+                   End Try
                End Sub)
     End Sub
 

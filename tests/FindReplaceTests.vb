@@ -87,6 +87,25 @@ Public Class FindReplaceTests
     End Sub
 
     <Fact>
+    Public Sub FindWithEveryTransactionHiddenSaysTheTextIsNotFound()
+        UI.Run(Sub()
+                   Dim account As frmAccountChild = AccountTests.OpenAccount("hidden.acnt", AccountTests.SampleLines(0), AccountTests.SampleLines(1), AccountTests.SampleLines(2))
+                   MDI.mnuHideOld.PerformClick()
+                   UI.Pump()
+                   BudgetTests.SelectRows(account.DGV)
+                   MDI.mnuFind.PerformClick()
+                   UI.Pump()
+                   Dim dlg As dlgFindReplace = Dialog()
+                   dlg.cboFindFind.Text = "Rent"
+                   dlg.btnFindFind.PerformClick()
+                   Assert.Equal("Text not found", dlg.lblFindStatus.Text)
+                   dlg.Close()
+                   MDI.mnuHideOld.PerformClick()
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SortSelectionKeepsTheRowOrderOfItemsWithEqualDates()
         UI.Run(Sub()
                    Dim budget As frmBudgetChild = BudgetTests.OpenBudget("equal.bud", BudgetTests.SampleLines(0),

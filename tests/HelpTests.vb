@@ -51,4 +51,27 @@ Public Class HelpTests
                    Program.CloseChildren()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub AControlRowWithAKeywordAndNoNavigatorGivesTheControlItsTopic()
+        UI.Run(Sub()
+                   Dim frm As frmBudgetMDI = Program.MDI()
+                   Program.CloseChildren()
+                   Dim szData As String = Path.Combine(Application.StartupPath, "BPContextHelpData.dat")
+                   Dim szSaved As String = File.ReadAllText(szData)
+                   Try
+                       File.AppendAllText(szData, "B_DGV" & vbTab & "budget_grid" & vbCrLf)
+                       HelpCommon.BuildHelp()
+                       frm.mnuNewBudget.PerformClick()
+                       UI.Pump()
+                       Dim budget As frmBudgetChild = frm.MdiChildren.OfType(Of frmBudgetChild)().Single()
+                       Assert.Equal("budget_grid.htm", budget.HelpProvider1.GetHelpKeyword(budget.DGV))
+                       Assert.Equal(HelpNavigator.Topic, budget.HelpProvider1.GetHelpNavigator(budget.DGV))
+                   Finally
+                       File.WriteAllText(szData, szSaved)
+                       HelpCommon.BuildHelp()
+                       Program.CloseChildren()
+                   End Try
+               End Sub)
+    End Sub
 End Class

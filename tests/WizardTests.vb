@@ -100,6 +100,29 @@ Public Class WizardTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub EditBudgetItemOffersAVariableAmountOnlyOnAWeeklyItem()
+        UI.Run(Sub()
+                   Dim budget As frmBudgetChild = BudgetTests.OpenBudget("variable.bud", BudgetTests.SampleLines)
+                   BudgetTests.SelectRows(budget.DGV, 3)
+                   Dim bMonthly, bWeekly As Boolean
+                   UI.Expect(Sub(f)
+                                 Dim dlg As dlgEditBudgetItem = CType(f, dlgEditBudgetItem)
+                                 dlg.cboMultiplier.SelectedItem = "2"
+                                 dlg.cboMultiplier.SelectedItem = "1"
+                                 bMonthly = dlg.chkVariableAmount.Enabled
+                                 dlg.optWeekly.Checked = True
+                                 bWeekly = dlg.chkVariableAmount.Enabled
+                                 UI.Click(dlg, "Cancel")
+                             End Sub)
+                   MDI.mnuEdit.PerformClick()
+                   UI.Pump()
+                   Assert.False(bMonthly)
+                   Assert.True(bWeekly)
+                   Program.CloseChildren()
+               End Sub)
+    End Sub
+
     ''' <summary>Fills the wizard's open item for a category and finishes it with OK.</summary>
     Private Shared Sub AddWithWizard(ByVal wizard As dlgAddBIWizard, ByVal szCategory As String, ByVal szDescription As String, ByVal ParamArray aszAmounts() As String)
         If Not wizard.OK_Button.Enabled Then wizard.cmdAddItem.PerformClick()
