@@ -855,8 +855,9 @@ Public Class dlgEditBudgetItem
     ''' <summary>
     ''' Stores the chosen multiplier and updates the labels. Above 1 the frequency label turns
     ''' plural, so 3 with Monthly reads "Months". A variable amount needs a weekly item with a
-    ''' multiplier of 1, so any other value disables and unchecks that box. That raises chkVariableAmount_CheckedChanged,
-    ''' which clears the week and Amount2. No selection compares equal to "" and skips all of this.
+    ''' multiplier of 1, so any other value or frequency disables and unchecks that box. That raises
+    ''' chkVariableAmount_CheckedChanged, which clears the week and Amount2. No selection compares
+    ''' equal to "" and skips all of this.
     ''' </summary>
     Private Sub cboInterval_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMultiplier.SelectedValueChanged
         If mbInitializing Then Exit Sub

@@ -1617,8 +1617,8 @@ Partial Public Class frmBudgetChild
     ''' <summary>
     ''' Rebuilds mSelections from DGV.SelectedRows. Each entry stores the row index, the matching ID
     ''' from BIs.BIList, the item's start date for date sorting, and the current cell's column,
-    ''' which the edit dialog starts on. SelectedRows need not be in row
-    ''' order, so callers sort the list before walking it.
+    ''' which the edit dialog starts on. SelectedRows need not be in row order, so callers sort the
+    ''' list before walking it.
     ''' </summary>
     Private Sub UpdateDGVSelectionList()
         Dim i, j As Integer
