@@ -190,7 +190,7 @@ Public Class BudgetTests
     End Sub
 
     <Fact>
-    Public Sub TheDatePickerReadsMonthDayYearUnderADayFirstCulture()
+    Public Sub TheDatePickerReadsMonthDayYearUnderADayFirstCultureAndKeepsAYearOutsideItsList()
         UI.Run(Sub()
                    Dim saved As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
                    Dim dlg As New dlgPickDate
@@ -200,6 +200,10 @@ Public Class BudgetTests
                        Assert.Equal("1/15/2025", dlg.PickedDate)
                        dlg.cboMonth.SelectedIndex = 2
                        Assert.Equal("3/15/2025", dlg.PickedDate)
+                       ' month and year only, as the check-off date allows
+                       dlg.HideCheckBoxes(True, False, True)
+                       dlg.PickedDate = "3/1950"
+                       Assert.Equal("3/1950", dlg.PickedDate)
                    Finally
                        Threading.Thread.CurrentThread.CurrentCulture = saved
                        dlg.Dispose()
