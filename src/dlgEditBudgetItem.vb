@@ -283,16 +283,6 @@ Public Class dlgEditBudgetItem
     End Property
 
     ''' <summary>
-    ''' Lets a caller see which control has focus, for example before calling the cut, copy and
-    ''' paste methods below.
-    ''' </summary>
-    Public ReadOnly Property ActveCntrl() As Control
-        Get
-            Return Me.ActiveControl
-        End Get
-    End Property
-
-    ''' <summary>
     ''' Returns the whole text of the focused text box, not just its selection. Any other kind of
     ''' control, or no focus at all, gives an empty string.
     ''' </summary>

@@ -310,7 +310,7 @@ Public Class dlgFindReplace
     ''' Replaces one match (or only selects the next match; see Replace), then asks the child form
     ''' to redraw the changed rows.
     ''' </summary>
-    Private Sub btnRelace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceReplace.Click
+    Private Sub btnReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceReplace.Click
         SaveValues()
         Replace()
         If mMDIChild IsNot Nothing Then mMDIChild.UpdateDisplay()

@@ -294,7 +294,7 @@ Public Class frmAccountChild : Implements IChildForm
                     Next
                     ' CutChildItem writes the same format name and PasteChildItem tests for it, so
                     ' all three must stay in step.
-                    My.Computer.Clipboard.SetData("{55C01406-0154-4512-AF8F-84646DD3509F}", szStuff)
+                    My.Computer.Clipboard.SetData(Common.ACCOUNTDATA10, szStuff)
                 Case Else
                     Err.Raise(1000, "Copy Child Item", "Cannot copy item with file format " & ATs.FileFormat)
             End Select
@@ -1791,7 +1791,7 @@ Public Class frmAccountChild : Implements IChildForm
                 For iCount As Integer = 1 To mSelections.Count
                     szStuff &= ATs(mSelections.SortedThings(iCount).RowID).WriteCSVLine10 & vbNewLine
                 Next
-                My.Computer.Clipboard.SetData("{55C01406-0154-4512-AF8F-84646DD3509F}", szStuff)
+                My.Computer.Clipboard.SetData(Common.ACCOUNTDATA10, szStuff)
             Case Else
                 Err.Raise(1000, "Copy Child Item", "Cannot copy item with file format " & ATs.FileFormat)
         End Select
@@ -2051,14 +2051,14 @@ Public Class frmAccountChild : Implements IChildForm
         Else
             blnAppend = True
         End If
-        If My.Computer.Clipboard.ContainsData("{55C01406-0154-4512-AF8F-84646DD3509F}") Then
+        If My.Computer.Clipboard.ContainsData(Common.ACCOUNTDATA10) Then
             Dim aStrings() As String
             Dim BT As clsATClass.clsAccountTransaction
             If mSelections.Count > 1 Then
                 Common.DisplayMessage(Nothing, "No more than one row can be selected", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
-            szStuff = My.Computer.Clipboard.GetData("{55C01406-0154-4512-AF8F-84646DD3509F}") & vbNewLine
+            szStuff = My.Computer.Clipboard.GetData(Common.ACCOUNTDATA10) & vbNewLine
             aStrings = Split(szStuff, vbCr)
             For intCount1 = 0 To UBound(aStrings)
                 If Mid(aStrings(intCount1), 1, 1) = vbLf Then

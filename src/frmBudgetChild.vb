@@ -349,7 +349,7 @@ Partial Public Class frmBudgetChild
             ' turned by the Catch into two Nothing controls, which lead to the "Nothing to copy"
             ' message below.
             Try
-                EBISC = Me.mEBI?.ActveCntrl
+                EBISC = Me.mEBI?.ActiveControl
                 ECSC = Me.mEC?.ActiveControl
             Catch
                 EBISC = Nothing
@@ -392,8 +392,8 @@ Partial Public Class frmBudgetChild
                     Lines = Lines + Me.BIs.Item(S.RowID).WriteCSVLine10 + vbCrLf
                 Next
                 ' This format name must match the one PasteChildItem checks and reads; both sides
-                ' use the same literal.
-                My.Computer.Clipboard.SetData("{573E651D-7FB6-47b0-8389-DEA930ED0280}", Lines)
+                ' use BUDGETDATA10.
+                My.Computer.Clipboard.SetData(Common.BUDGETDATA10, Lines)
             Case Else
                 Err.Raise(1000, "Copy Child Item", "Cannot copy item with file format " + Me.BIs.FileFormat)
         End Select
@@ -469,7 +469,7 @@ Partial Public Class frmBudgetChild
             Dim SourceTextBox As TextBox
             Dim DestTextBox As TextBox
             Try
-                EBISC = Me.mEBI?.ActveCntrl
+                EBISC = Me.mEBI?.ActiveControl
                 ECSC = Me.mEC?.ActiveControl
             Catch
                 EBISC = Nothing
@@ -506,7 +506,7 @@ Partial Public Class frmBudgetChild
                     S = Me.mSelections.SortedThings(I)
                     Lines = Lines + Me.BIs.Item(S.RowID).WriteCSVLine10 + vbCrLf
                 Next
-                My.Computer.Clipboard.SetData("{573E651D-7FB6-47b0-8389-DEA930ED0280}", Lines)
+                My.Computer.Clipboard.SetData(Common.BUDGETDATA10, Lines)
             Case Else
                 Err.Raise(1000, "Copy Child Item", "Cannot copy item with file format " + Me.BIs.FileFormat)
         End Select
@@ -894,7 +894,7 @@ Partial Public Class frmBudgetChild
             Dim SourceTextBox As TextBox
             Dim DestTextBox As TextBox
             Try
-                EBISC = Me.mEBI?.ActveCntrl
+                EBISC = Me.mEBI?.ActiveControl
                 ECSC = Me.mEC?.ActiveControl
             Catch
                 EBISC = Nothing
@@ -936,9 +936,9 @@ Partial Public Class frmBudgetChild
         End If
 
         ' StartItem "1.0" is passed to ReadCSVLine for every line read from this format.
-        If My.Computer.Clipboard.ContainsData("{573E651D-7FB6-47b0-8389-DEA930ED0280}") = True Then
+        If My.Computer.Clipboard.ContainsData(Common.BUDGETDATA10) = True Then
             StartItem = "1.0"
-            Lines = My.Computer.Clipboard.GetData("{573E651D-7FB6-47b0-8389-DEA930ED0280}")
+            Lines = My.Computer.Clipboard.GetData(Common.BUDGETDATA10)
             UsingCSV1 = True
         End If
         If UsingCSV1 Then
@@ -1062,7 +1062,7 @@ Partial Public Class frmBudgetChild
         Me.UpdateDGVSelectionList()
         'Check to see whether text box is selected in DGV. If so, that is what's selected
         If Me.mbEditing Then
-            EBISC = Me.mEBI?.ActveCntrl
+            EBISC = Me.mEBI?.ActiveControl
             ECSC = Me.mEC?.ActiveControl
             If EBISC IsNot Nothing Then
                 If TypeOf (EBISC) Is TextBox Then

@@ -107,7 +107,7 @@ Partial Public Class frmBudgetMDI
                     ' Plain text enables Paste only when a text box is part of the selection:
                     ' TEXT_BOX with text on the clipboard gives True, while ONE_ROW with text
                     ' gives False.
-                    If Clipboard.ContainsData("{573E651D-7FB6-47b0-8389-DEA930ED0280}") Then
+                    If Clipboard.ContainsData(BUDGETDATA10) Then
                         CanPaste = True
                     ElseIf Clipboard.ContainsText Then
                         CanPaste = (SelectedItemStatus = SELECTED_ITEM_STATUS.TEXT_BOX) Or _
@@ -135,7 +135,7 @@ Partial Public Class frmBudgetMDI
                     CanMoveRow = False
                     ' Accounts check a different clipboard format name from budgets, so rows
                     ' copied from a budget do not enable Paste in an account, and the reverse.
-                    If Clipboard.ContainsData("{55C01406-0154-4512-AF8F-84646DD3509F}") Then
+                    If Clipboard.ContainsData(ACCOUNTDATA10) Then
                         CanPaste = True
                     ElseIf Clipboard.ContainsText Then
                         CanPaste = (SelectedItemStatus = SELECTED_ITEM_STATUS.TEXT_BOX) Or _
