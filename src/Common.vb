@@ -238,10 +238,8 @@ Public Module Common
     Public Function GetPageSettings(ByVal PS As clsPageSetupData) As PrintDocument
         'This function is used to reconstruct clsPageSettingsData into a PrintDocument
         'returned by this function
-        Dim DP As Object = New PrintDocument
+        Dim DP As New PrintDocument
 
-        ' DP is typed As Object, so these property accesses are resolved at run time and the value
-        ' is cast back to PrintDocument on return.
         DP.DefaultPageSettings.PrinterSettings.PrinterName = PS.PrinterName
         DP.DefaultPageSettings.PaperSize = PS.PaperSize
         ' Only the exact text "Landscape" switches orientation, and any other value leaves the new
@@ -262,7 +260,7 @@ Public Module Common
         DP.DefaultPageSettings.PrinterSettings.FromPage = PS.FromPage
         DP.DefaultPageSettings.PrinterSettings.ToPage = PS.ToPage
 
-        Return CType(DP, PrintDocument)
+        Return DP
 
     End Function
     ''' <summary>

@@ -33,7 +33,7 @@ Public Class clsATClass
         ''' <summary>
         ''' Lowest running balance in cents, written only by CalculateBalance.
         ''' </summary>
-        Private mintLowestBalance As String = 0
+        Private mintLowestBalance As Integer = 0
         ''' <summary>
         ''' Starting balance minus the lowest running balance, in cents; CalculateBalance keeps it
         ''' at zero or above.
@@ -1661,7 +1661,7 @@ OldCheckEnd:
             mintID += 1
             ' Increments the shared counter first, so the first transaction in the process gets ID
             ' 1.
-            mszID = mintID.ToString
+            mszID = mintID
             If Not TheParent Is Nothing Then
                 mParent = TheParent
             Else

@@ -347,7 +347,7 @@ Public Class clsBIClass
                     End If
                     If Trim(DateParts(2)) = "" Then
                         DateParts(2) = CStr(Year(Now))
-                    ElseIf Trim(CStr(Len(DateParts(2)))) = 2 Then
+                    ElseIf Len(DateParts(2)) = 2 Then
                         DateParts(2) = CStr(CDbl(DateParts(2)) + 2000)
                     End If
                     mszStartDate = Trim(DateParts(0)) & "/" & Trim(DateParts(1)) & "/" & Trim(DateParts(2))
@@ -439,7 +439,7 @@ Public Class clsBIClass
         End Sub
         Public Sub New(Optional ByRef MyParent As clsBudgetItems = Nothing)
             mintID += 1
-            mszID = mintID.ToString
+            mszID = mintID
             If MyParent IsNot Nothing Then
                 mParent = MyParent
             Else
@@ -1046,7 +1046,7 @@ Public Class clsBIClass
                     End If
                     If Trim(DateParts(2)) = "" Then
                         DateParts(2) = CStr(Year(Now))
-                    ElseIf Trim(CStr(Len(DateParts(2)))) = 2 Then
+                    ElseIf Len(DateParts(2)) = 2 Then
                         DateParts(2) = CStr(CDbl(DateParts(2)) + 2000)
                     End If
                     mszEndDate = Trim(DateParts(0)) & "/" & Trim(DateParts(1)) & "/" & Trim(DateParts(2))
@@ -1111,7 +1111,7 @@ Public Class clsBIClass
                     End If
                     If Trim(DateParts(2)) = "" Then
                         DateParts(2) = CStr(Year(Now))
-                    ElseIf Trim(CStr(Len(DateParts(2)))) = 2 Then
+                    ElseIf Len(DateParts(2)) = 2 Then
                         DateParts(2) = CStr(CDbl(DateParts(2)) + 2000)
                     End If
                     mszStartDate = Trim(DateParts(0)) & "/" & Trim(DateParts(1)) & "/" & Trim(DateParts(2))

@@ -89,7 +89,7 @@ Public Class clsControlItemClass
         ''' </summary>
         Sub New(Optional ByRef TheParent As clsControlItems = Nothing)
             mintID += 1
-            mszID = mintID.ToString
+            mszID = mintID
             If Not TheParent Is Nothing Then _
             mParent = TheParent
         End Sub

@@ -137,7 +137,7 @@ Public Class clsFindAndReplace
         ''' </summary>
         Sub New(Optional ByRef TheParent As clsThings = Nothing)
             mintID += 1
-            mszID = mintID.ToString
+            mszID = mintID
             If Not TheParent Is Nothing Then mParent = TheParent
         End Sub
 

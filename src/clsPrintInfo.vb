@@ -306,14 +306,14 @@ Public Class clsPrintInfo
         ''' Contains and Exists do the same key lookup on the underlying Collection.
         ''' </summary>
         Public Function Contains(ByVal Key As String) As Boolean
-            Return CBool(Me.colThings.Contains(Key))
+            Return Me.colThings.Contains(Key)
         End Function
         'Count property definition 
         Public Function Count() As Integer
             Return Me.colThings.Count
         End Function
         Public Function Exists(ByVal Key As String) As Boolean
-            Return CBool(Me.colThings.Contains(Key))
+            Return Me.colThings.Contains(Key)
         End Function
         ''' <summary>
         ''' Creates a new collection of items
@@ -447,7 +447,7 @@ Public Class clsPrintInfo
         ''' </summary>
         Public ReadOnly Property SortedThingArray() As Object
             Get
-                Return CObj(mSortedThings)
+                Return mSortedThings
             End Get
         End Property
 

@@ -147,7 +147,7 @@ Public Class clsSelectionClass
             mParent = Nothing
             mintRow = 0
             mintID += 1
-            mszID = CInt(mintID.ToString())
+            mszID = mintID
             If TheParent IsNot Nothing Then
                 mParent = TheParent
             End If

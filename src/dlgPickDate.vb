@@ -194,7 +194,7 @@ Public Class dlgPickDate
         If chkNoDay.Checked Then
             ' The month and day parts carry their own trailing slash, so leaving the day empty
             ' yields "3/2024" and not "3//2024".
-            szMonth = CInt(cboMonth.SelectedIndex) + 1 & "/"
+            szMonth = cboMonth.SelectedIndex + 1 & "/"
             szDay = ""
             szYear = MonthCalendar1.SelectionRange.Start.Year.ToString()
         Else

@@ -240,7 +240,6 @@ Partial Public Class frmBudgetChild
         Dim S As clsSelectionClass.clsSelection
 
         If Me.mSelections.Count() = 0 Then
-            EO = New Object
             EO = Nothing
             Common.DisplayMessage(EO, "No row selected", MsgBoxStyle.Exclamation)
             Exit Sub
@@ -542,7 +541,6 @@ Partial Public Class frmBudgetChild
     Public Sub DeleteItem() Implements MelsaTro.IChildForm.DeleteItem
         Dim EO As Object
         If Me.mSelections.Count() = 0 Then
-            EO = New Object
             EO = Nothing
             Common.DisplayMessage(EO, "No row selected", MsgBoxStyle.Exclamation)
             Exit Sub
@@ -706,7 +704,6 @@ Partial Public Class frmBudgetChild
         Dim dlg As dlgEditBudgetItem
         Dim s As String = ""
 
-        EO = New Object
         EO = Nothing
 
         If Me.BIs.Count() = 0 Then         'No objects in list add one appropriate control
@@ -798,7 +795,6 @@ Partial Public Class frmBudgetChild
         Dim EO As Object
         Dim S As clsSelectionClass.clsSelection
         If Me.mSelections.Count() = 0 Then
-            EO = New Object
             EO = Nothing
             Common.DisplayMessage(EO, "No row selected", MsgBoxStyle.Information)
             Exit Sub
@@ -836,7 +832,6 @@ Partial Public Class frmBudgetChild
         Dim EO As Object
         Dim S As clsSelectionClass.clsSelection
         If Me.mSelections.Count() = 0 Then
-            EO = New Object
             EO = Nothing
             Common.DisplayMessage(EO, "No row selected", MsgBoxStyle.Information)
             Exit Sub
@@ -863,7 +858,7 @@ Partial Public Class frmBudgetChild
 
     Public Property ParentMDI() As Form Implements MelsaTro.IChildForm.ParentMDI
         Get
-            Return CType(MdiParent, Form)
+            Return MdiParent
         End Get
         Set(ByVal value As Form)
             MdiParent = value
@@ -1777,7 +1772,7 @@ Partial Public Class frmBudgetChild
     Private mSF As New StringFormat
     Private mSFCenter As StringFormat
     Private mSFRight As New StringFormat With {.Alignment = StringAlignment.Far}
-    Private msngTextWidth As String
+    Private msngTextWidth As Single
     Private msngTTWidth As Single
     Private msngYOffset As Single
     ''' <summary>
@@ -2369,7 +2364,7 @@ Partial Public Class frmBudgetChild
     ''' </summary>
     Private Sub txtStartingBalance_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStartingBalance.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Enter Then
-            Me.SelectNextControl(DirectCast(Me.txtStartingBalance, Control), True, True, False, True)
+            Me.SelectNextControl(Me.txtStartingBalance, True, True, False, True)
         End If
     End Sub
 
@@ -2465,7 +2460,7 @@ Partial Public Class frmBudgetChild
         sfl.LineAlignment = StringAlignment.Center
         sfr.LineAlignment = StringAlignment.Center
 
-        szt = New SizeF(CType(msngTextWidth, Single), yOffset)
+        szt = New SizeF(msngTextWidth, yOffset)
         szB1 = G.MeasureString("Min Starting Balance", mFont, szt, mSF)
         szB9 = G.MeasureString(Me.BIs.StartDate, mFont, szt, mSF)
         szB5 = G.MeasureString(Me.BIs.EndDate, mFont, szt, mSF)
@@ -2484,7 +2479,7 @@ Partial Public Class frmBudgetChild
         ' 0.1 inch past it. With a text width of 7.5, a right margin of 0.5, a label of 1.4 and a
         ' widest value of 0.8, widR is 4.25, widL is 2.2 and the left boxes start at 2.05.
         widL = szB1.Width + widW
-        widR = CDbl(msngTextWidth) / 2.0 + msngMarginRight
+        widR = msngTextWidth / 2.0 + msngMarginRight
         widW = widR - widL
         rectR1 = New RectangleF(widW, y1, widL - 0.1, yOffset)
         rectR2 = New RectangleF(widW, y2, widL - 0.1, yOffset)
@@ -2663,7 +2658,7 @@ Partial Public Class frmBudgetChild
 
         'Verify that all of the important fields are printable
         tempSize = msngDateWidth + msngAmountWidth + msngTTWidth + 2 + 1.5 + 0.4
-        If tempSize > CDbl(msngTextWidth) Then
+        If tempSize > msngTextWidth Then
             Dim EO As ErrObject
             EO = Nothing
             Common.DisplayMessage(EO, "Paper is too narrow to print report", MsgBoxStyle.Exclamation)
@@ -2671,7 +2666,7 @@ Partial Public Class frmBudgetChild
         End If
 
         'Now compute the numbers from the maximum column width
-        msngCommentWidth = CDbl(msngTextWidth) - msngDateWidth - msngAmountWidth - msngTTWidth - 0.2F
+        msngCommentWidth = msngTextWidth - msngDateWidth - msngAmountWidth - msngTTWidth - 0.2F
 
         'Adjust the columns until they fit if needed
         If (msngDescWidth + msngFlagsWidth) <= msngCommentWidth Then
@@ -2689,7 +2684,7 @@ Partial Public Class frmBudgetChild
         End If
 
         'Set gap between columns
-        msngGapWidth = (CDbl(msngTextWidth) - msngDateWidth - msngAmountWidth - msngTTWidth - msngDescWidth - msngFlagsWidth) / 4
+        msngGapWidth = (msngTextWidth - msngDateWidth - msngAmountWidth - msngTTWidth - msngDescWidth - msngFlagsWidth) / 4
         ' The spare width is split into four gaps of at most 0.25 inch each.
         If msngGapWidth > 0.25 Then msngGapWidth = 0.25
 
@@ -2946,7 +2941,7 @@ Partial Public Class frmBudgetChild
             PageItem = mPages(mintPageNumber).PageItems(i)
             bi = BIs.Item(PageItem.ItemID)
             If bi.Mode = Common.BIMODE.CATEGORY Then
-                G.DrawString(bi.Comments, mFontB, Brushes.Black, New RectangleF(msngMarginLeft, PageItem.Y, CSng(msngTextWidth), msngLineHeight * 1.25F), mSF)
+                G.DrawString(bi.Comments, mFontB, Brushes.Black, New RectangleF(msngMarginLeft, PageItem.Y, msngTextWidth, msngLineHeight * 1.25F), mSF)
             Else
                 ' Amounts that are paid out print with a minus sign, as GetFlags does for the
                 ' variable amount.
@@ -2964,7 +2959,7 @@ Partial Public Class frmBudgetChild
             End If
         Next
 
-        G.DrawString("Page " & mintPageNumber, mFont, Brushes.Black, New RectangleF(msngMarginLeft, msngPaperHeight - msngMarginBottom, CSng(msngTextWidth), msngLineHeight), mSFCenter)
+        G.DrawString("Page " & mintPageNumber, mFont, Brushes.Black, New RectangleF(msngMarginLeft, msngPaperHeight - msngMarginBottom, msngTextWidth, msngLineHeight), mSFCenter)
         mintPageNumber += 1
         e.HasMorePages = mintPageNumber <= intLastPage
     End Sub
