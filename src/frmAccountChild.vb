@@ -431,7 +431,7 @@ Public Class frmAccountChild : Implements IChildForm
     Private Sub FitColumnWidths()
         Common.Status("Fitting Column Widths")
         Dim intColumnWidth As Integer
-        mszColumnWidths = "70|"
+        mszColumnWidths = Common.MINDATECOLWIDTH & "|"
         For intCount As Integer = 1 To DGV.Columns.Count - 1
             DGV.AutoResizeColumn(intCount, DataGridViewAutoSizeColumnMode.AllCells)
             intColumnWidth = DGV.Columns(intCount).Width

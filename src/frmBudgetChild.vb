@@ -1446,7 +1446,7 @@ Partial Public Class frmBudgetChild
     Private Sub FitColumnWidths()
         Dim i As Integer
         Common.Status("Fitting Column Widths")
-        Me.mszColumnWidths = "70|"
+        Me.mszColumnWidths = Common.MINDATECOLWIDTH & "|"
         For i = 1 To DGV.Columns.Count - 1
             Dim X As Integer
             Me.DGV.AutoResizeColumn(i, DataGridViewAutoSizeColumnMode.AllCells)
