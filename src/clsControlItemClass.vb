@@ -140,7 +140,6 @@ Public Class clsControlItemClass
             Dim newitem As New clsControlItem(Me)
 
             colControlItems.Add(newitem, newitem.ID)
-            Dim i As Integer = Count() - 1
             Add = newitem
             Me.ItemChanged()
             mbSortOK = False

@@ -288,7 +288,6 @@ Public Class clsPageSetupData
         ' False at the first one that fails, so only a setup that passes every check reaches the
         ' final True.
         Dim bTest As Boolean = False
-        Dim c As Integer = 0
         Dim clsFonts As FontCollection
         Dim sngFontSize As Single
         Dim szCandidate As String

@@ -99,7 +99,6 @@ Public Class dlgOptions
   End Sub
 
   Private Sub ButtonHelp(ByVal sender As Object, ByVal hlpevent As HelpEventArgs)
-    Const SUBNAME As String = "ButtonHelp"
     Dim btnSender As Control = Nothing
     Dim h As HelpCommon.clsHelpDataRecord = Nothing
     Dim nav As HelpNavigator
@@ -131,7 +130,6 @@ Public Class dlgOptions
 
   ' ReSharper disable InconsistentNaming
   Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Const SUBNAME As String = "frmOptions_Load"
     Dim ctl As Control = Nothing
     Dim grb As GroupBox
     Dim ctlChild As Control

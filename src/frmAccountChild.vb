@@ -1778,8 +1778,6 @@ Public Class frmAccountChild : Implements IChildForm
     ''' </summary>
     Public Sub CutChildItem() Implements IChildForm.CutChildItem
         Dim szStuff As String = ""
-        Dim intCount As Integer = 0
-        Dim blnAND As Boolean = False
         If mSelections.Count = 0 Then
             Common.DisplayMessage(Nothing, "Nothing selected", MsgBoxStyle.Information)
             Exit Sub
@@ -2278,9 +2276,6 @@ Public Class frmAccountChild : Implements IChildForm
         Dim intStartingSelectionRow As Integer
         Dim strColumnWidths As String = ""
         Dim strDesiredRowID As String
-        Dim blnOkId As Boolean = False
-        Dim blnOKRnum As Boolean = False
-        Dim intRnum As Integer = 0
         If mbInDesignMode Then Exit Sub
         If Not mbFormLoadComplete Then Exit Sub
         ' Captured before Rows.Clear, which discards the grid's own selection.

@@ -119,7 +119,7 @@ Partial Public Class frmBudgetChild
     Public Sub AddCategory() Implements MelsaTro.IChildForm.AddCategory
         Dim dlg As New MelsaTro.dlgEditCategory
         Dim EO As ErrObject = Nothing
-        Dim i, j As Integer
+        Dim j As Integer
         Dim C As clsBIClass.clsBudgetItem = Nothing
 
         If BIs.Count() = 0 Then         'No objects in list add one 
@@ -327,9 +327,6 @@ Partial Public Class frmBudgetChild
     Public Sub CopyChildItem() Implements MelsaTro.IChildForm.CopyChildItem
         Dim Lines As String = ""
         Dim I As Integer = 0
-        Dim J As Integer = 0
-        Dim ThisLine As String
-        Dim UseCSV1 As Boolean = False
         Dim SIS As Common.SELECTED_ITEM_STATUS
         SIS = SelectedItemStatus()
         If SIS = Common.SELECTED_ITEM_STATUS.NONE Then
@@ -341,9 +338,8 @@ Partial Public Class frmBudgetChild
 
         'See whether a text item was selected
         If SIS = Common.SELECTED_ITEM_STATUS.TEXT_BOX Then
-            Dim sourceControl, EBISC, ECSC As Control
+            Dim EBISC, ECSC As Control
             Dim SourceTextBox As TextBox
-            Dim DestTextBox As TextBox
             ' Either dialog field can be Nothing, and then gives no control. Any other error is
             ' turned by the Catch into two Nothing controls, which lead to the "Nothing to copy"
             ' message below.
@@ -365,9 +361,9 @@ Partial Public Class frmBudgetChild
                 End If
             ElseIf (ECSC IsNot Nothing) Then
                 If TypeOf (ECSC) Is TextBox Then
-                    DestTextBox = DirectCast(ECSC, TextBox)
+                    SourceTextBox = DirectCast(ECSC, TextBox)
                     My.Computer.Clipboard.Clear()
-                    My.Computer.Clipboard.SetText(DestTextBox.Text)
+                    My.Computer.Clipboard.SetText(SourceTextBox.Text)
                     Exit Sub
                 End If
             End If
@@ -450,9 +446,6 @@ Partial Public Class frmBudgetChild
     Public Sub CutChildItem() Implements MelsaTro.IChildForm.CutChildItem
         Dim Lines As String = ""
         Dim I As Integer = 0
-        Dim J As Integer = 0
-        Dim ThisLine As String
-        Dim UseCSV1 As Boolean = False
         Dim SIS As Common.SELECTED_ITEM_STATUS
         SIS = SelectedItemStatus()
         If SIS = Common.SELECTED_ITEM_STATUS.NONE Then
@@ -464,9 +457,8 @@ Partial Public Class frmBudgetChild
 
         'See whether a text item was selected
         If SIS = Common.SELECTED_ITEM_STATUS.TEXT_BOX Then
-            Dim sourceControl, EBISC, ECSC As Control
+            Dim EBISC, ECSC As Control
             Dim SourceTextBox As TextBox
-            Dim DestTextBox As TextBox
             Try
                 EBISC = Me.mEBI?.ActiveControl
                 ECSC = Me.mEC?.ActiveControl
@@ -483,10 +475,10 @@ Partial Public Class frmBudgetChild
                     Exit Sub
                 End If
             ElseIf (ECSC IsNot Nothing) Then
-                DestTextBox = DirectCast(ECSC, TextBox)
+                SourceTextBox = DirectCast(ECSC, TextBox)
                 My.Computer.Clipboard.Clear()
-                My.Computer.Clipboard.SetText(DestTextBox.Text)
-                DestTextBox.Text = ""
+                My.Computer.Clipboard.SetText(SourceTextBox.Text)
+                SourceTextBox.Text = ""
                 Exit Sub
             End If
             Dim EO As Object
@@ -702,7 +694,6 @@ Partial Public Class frmBudgetChild
         Dim EO As Object
         Dim i, j As Integer
         Dim dlg As dlgEditBudgetItem
-        Dim s As String = ""
 
         EO = Nothing
 
@@ -885,8 +876,7 @@ Partial Public Class frmBudgetChild
         If (SIS = Common.SELECTED_ITEM_STATUS.TEXT_BOX Or
           SIS = Common.SELECTED_ITEM_STATUS.ONE_ROW_AND_TEXT_BOX Or
           SIS = Common.SELECTED_ITEM_STATUS.TWO_OR_MORE_ROWS_AND_TEXT_BOX) AndAlso My.Computer.Clipboard.ContainsText() Then
-            Dim sourceControl, EBISC, ECSC As Control
-            Dim SourceTextBox As TextBox
+            Dim EBISC, ECSC As Control
             Dim DestTextBox As TextBox
             Try
                 EBISC = Me.mEBI?.ActiveControl
@@ -1098,7 +1088,6 @@ Partial Public Class frmBudgetChild
         End Get
         Set(ByVal Value As Integer)
             Dim i, j As Integer
-            Dim S As clsSelectionClass.clsSelection
             If Value < 0 Or Value >= DGV.Rows.Count Then Exit Property
             i = DGV.FirstDisplayedScrollingRowIndex
             j = DGV.DisplayedRowCount(False)
@@ -1125,8 +1114,7 @@ Partial Public Class frmBudgetChild
     Public Sub SortSelection() Implements MelsaTro.IChildForm.SortSelection
         Dim i, j, MinRow, MaxRow, NumSelections, SelRow As Integer
         Dim TempSelections As New clsSelectionClass.clsSelections
-        Dim S, TempS As clsSelectionClass.clsSelection
-        Dim B As clsBIClass.clsBudgetItem
+        Dim TempS As clsSelectionClass.clsSelection
 
         NumSelections = mSelections.Count()
         If NumSelections < 2 Then Exit Sub
@@ -1192,10 +1180,9 @@ Partial Public Class frmBudgetChild
     ''' </summary>
     Public Sub UpdateDisplay() Implements MelsaTro.IChildForm.UpdateDisplay
         Dim C As Control = Nothing
-        Dim Change As Boolean = False
         Dim ColWidths() As String = New String() {}
         Dim col As DataGridViewColumn
-        Dim FirstColumn, FirstRow, i, k, NumRows, RowID, ColWidth As Integer
+        Dim FirstColumn, FirstRow, i, k, ColWidth As Integer
         Dim szColWidths As String = ""
         Dim Values As Object() = Nothing
         Dim x As Boolean = False
@@ -1929,7 +1916,7 @@ Partial Public Class frmBudgetChild
     ''' </summary>
     Private Sub frmBudgetChild_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim i As Integer
-        Dim SZ, Temp As String
+        Dim SZ As String
         Dim c As DataGridViewTextBoxColumn
         Dim cb As DataGridViewCheckBoxColumn
 
@@ -2444,7 +2431,7 @@ Partial Public Class frmBudgetChild
         Dim sfl As StringFormat
         Dim sfr As StringFormat
         Dim szt As SizeF
-        Dim szB1, szB2, szB3, szB4, szB5, szB6, szB7, szB8, szB9, szW As SizeF
+        Dim szB1, szB4, szB5, szB6, szB7, szB8, szB9 As SizeF
         Dim rectR1, rectR2, rectR3, rectL1, rectL2, rectL3 As RectangleF
         Dim y1, y2, y3, yOffset, widL, widR, widW As Single
         Dim p As Pen

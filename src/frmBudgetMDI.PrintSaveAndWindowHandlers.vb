@@ -21,7 +21,6 @@ Partial Public Class frmBudgetMDI
     '   Purpose:  Print active child
     Private Sub PrintMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPrint.Click
 
-        Dim AutoScale As Boolean = False
         ' A blank document is attached to the dialog so that the printer choices made in it can be
         ' read back.
         Dim PD As New System.Drawing.Printing.PrintDocument
