@@ -1214,13 +1214,13 @@ Public Class frmAccountChild : Implements IChildForm
         txtComments.TabIndex = 11
         cmdOK.TabIndex = 12
         'set up DGV
-        Dim style As DataGridViewCellStyle = New DataGridViewCellStyle
-        Dim tst As DataGridViewCellStyle = New DataGridViewCellStyle
-        style.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
-        tst.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        Dim centerStyle As DataGridViewCellStyle = New DataGridViewCellStyle
+        Dim leftStyle As DataGridViewCellStyle = New DataGridViewCellStyle
+        centerStyle.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        leftStyle.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         ' turn off wrapping at this level to improve performance
-        style.WrapMode = DataGridViewTriState.False
-        tst.WrapMode = DataGridViewTriState.False
+        centerStyle.WrapMode = DataGridViewTriState.False
+        leftStyle.WrapMode = DataGridViewTriState.False
         'set properties of the DataGridView
         With DGV
             .AllowUserToAddRows = False
@@ -1258,9 +1258,9 @@ Public Class frmAccountChild : Implements IChildForm
             Select Case ColumnNumber
                 ' Short fields are centred; Description and Comments are left-aligned.
                 Case 0, 1, 3, 4, 5
-                    column.DefaultCellStyle = style
+                    column.DefaultCellStyle = centerStyle
                 Case 2, 6
-                    column.DefaultCellStyle = tst
+                    column.DefaultCellStyle = leftStyle
             End Select
             column.Name = strName
             column.HeaderText = strName

@@ -1989,12 +1989,12 @@ Partial Public Class frmBudgetChild
         DGV.TabIndex = 6
 
         'Set alignment
-        Dim dc2 As New DataGridViewCellStyle
-        Dim dc3 As New DataGridViewCellStyle
-        dc2.Alignment = DataGridViewContentAlignment.MiddleCenter
-        dc3.Alignment = DataGridViewContentAlignment.MiddleLeft
-        dc2.WrapMode = DataGridViewTriState.False
-        dc3.WrapMode = DataGridViewTriState.False
+        Dim centerStyle As New DataGridViewCellStyle
+        Dim leftStyle As New DataGridViewCellStyle
+        centerStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        leftStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        centerStyle.WrapMode = DataGridViewTriState.False
+        leftStyle.WrapMode = DataGridViewTriState.False
 
         'Set basic properties of DGV
         With DGV
@@ -2021,11 +2021,11 @@ Partial Public Class frmBudgetChild
         End With
 
         'Set the alignment for all header columns
-        Dim dc0 As New DataGridViewCellStyle
-        dc0.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Dim columnsStyle As New DataGridViewCellStyle
+        columnsStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-        dc0.WrapMode = DataGridViewTriState.True
-        DGV.ColumnHeadersDefaultCellStyle = dc0
+        columnsStyle.WrapMode = DataGridViewTriState.True
+        DGV.ColumnHeadersDefaultCellStyle = columnsStyle
 
         ' The column order must match the Values arrays in UpdateDisplay. Indexes 0 to 14 hold
         ' start, end, type, frequency text, offset, description, amount, comments, five flags
@@ -2039,21 +2039,21 @@ Partial Public Class frmBudgetChild
                 ' BIList order.
                 Case 0, 1, 2, 3, 4, 6, 13, 14
                     c = New DataGridViewTextBoxColumn
-                    c.DefaultCellStyle = dc2
+                    c.DefaultCellStyle = centerStyle
                     c.Name = SZ
                     c.HeaderText = SZ
                     c.SortMode = DataGridViewColumnSortMode.NotSortable
                     DGV.Columns.Insert(i, c)
                 Case 5, 7
                     c = New DataGridViewTextBoxColumn
-                    c.DefaultCellStyle = dc3
+                    c.DefaultCellStyle = leftStyle
                     c.Name = SZ
                     c.HeaderText = SZ
                     c.SortMode = DataGridViewColumnSortMode.NotSortable
                     DGV.Columns.Insert(i, c)
                 Case 8, 9, 10, 11, 12
                     cb = New DataGridViewCheckBoxColumn
-                    cb.DefaultCellStyle = dc2
+                    cb.DefaultCellStyle = centerStyle
                     cb.Name = SZ
                     cb.HeaderText = SZ
                     cb.SortMode = DataGridViewColumnSortMode.NotSortable
