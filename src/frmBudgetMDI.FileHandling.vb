@@ -76,13 +76,13 @@ Partial Public Class frmBudgetMDI
             'Check for unsaved files
             CanSave = False
             Dim OpenChildForm As IChildForm
-            Dim chformmessage As String
+            Dim ChildFormType As String
             ' Every open child is scanned, not just the active one, so Save All appears when any
             ' Budget or Account document has unsaved changes. SlaveAccount children are skipped,
             ' and the loop stops at the first dirty form.
             For Each OpenChildForm In MdiChildren
-                chformmessage = OpenChildForm.FormType()
-                If chformmessage = "Budget" OrElse chformmessage = "Account" Then
+                ChildFormType = OpenChildForm.FormType()
+                If ChildFormType = "Budget" OrElse ChildFormType = "Account" Then
                     If OpenChildForm.IsDirty Then
                         CanSave = True
                         Exit For

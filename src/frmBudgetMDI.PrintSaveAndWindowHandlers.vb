@@ -243,7 +243,7 @@ Partial Public Class frmBudgetMDI
 
     Private Sub ShowNewAccountForm(ByVal sender As Object, ByVal e As EventArgs) Handles mnuNewAccount.Click, btnNewAccount.Click
 
-        Dim NewMDIChild2 As frmAccountChild
+        Dim NewMDIChild As frmAccountChild
         Dim ChildFormTitle As String
 
         ' create a new instance of the form to be opened
@@ -256,9 +256,9 @@ Partial Public Class frmBudgetMDI
             Childform = CreateNewChildForm(ChildFormTitle, "Account")
             ' Converts the IChildForm result to frmAccountChild. A result of another type throws,
             ' and the Catch reports it.
-            NewMDIChild2 = Childform
+            NewMDIChild = Childform
 
-            NewMDIChild2.Show()
+            NewMDIChild.Show()
         Catch
             DisplayMessage(Err, "Cannot Create New Account Form", MsgBoxStyle.Critical)
         Finally
