@@ -114,7 +114,7 @@ Public Class clsATClass
                     ' GetCents turns "12.5" into 1250. ItemChanged(True) marks balances stale, so
                     ' the next CalculateBalance overwrites this value with the computed
                     ' checked-off total.
-                    mintCheckedOffBalance = ClsATClass.GetCents(Value)
+                    mintCheckedOffBalance = clsATClass.GetCents(Value)
                     ItemChanged(True)
                 Catch Exc As System.Exception
                     ' Input GetCents rejects is reported and the previous value is kept.

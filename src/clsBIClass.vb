@@ -87,7 +87,7 @@ Public Class clsBIClass
                     ' Only a real change in cents marks the item changed, so retyping "12.5" over
                     ' "12.50" does not.
                     If intCents <> mintAmount Then
-                        ItemChanged(TRUE)
+                        ItemChanged(True)
                     End If
                     mintAmount = intCents
                 Catch ex As Exception
@@ -111,7 +111,7 @@ Public Class clsBIClass
                     Dim intCents As Integer
                     intCents = GetCents(Value)
                     If intCents <> mintAmount2 Then
-                        ItemChanged(TRUE)
+                        ItemChanged(True)
                     End If
                     mintAmount2 = intCents
                 Catch ex As Exception
@@ -195,7 +195,7 @@ Public Class clsBIClass
                 ' period.
                 If Value <> mszEndDate Then
                     mszEndDate = Trim(Value)
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -218,7 +218,7 @@ Public Class clsBIClass
                 ' transactions are generated.
                 If Value <> mszFrequency Then
                     mszFrequency = Trim(Value)
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -238,7 +238,7 @@ Public Class clsBIClass
                         Case Is < 1, Is>24
                             mintFreqMultiplier = 1
                     End Select
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -260,7 +260,7 @@ Public Class clsBIClass
             Set(ByVal Value As Boolean)
                 If value <> mbLastWeekOfMonth Then
                     mbLastWeekOfMonth = value
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -278,7 +278,7 @@ Public Class clsBIClass
                         Case Is < -31, Is > 31
                             mintOffset = 0
                     End Select
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -388,7 +388,7 @@ Public Class clsBIClass
             Set(ByVal Value As String)
                 If Value <> mszWeekOfMonth Then
                     mszWeekOfMonth = Trim(Value)
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -398,7 +398,7 @@ Public Class clsBIClass
         ''' notification. Every other field goes through the target's setters, so the target and its
         ''' parent are marked changed where values differ. ID, Row and parent are not copied.
         ''' </summary>
-        Public Sub CopyTo(ByRef pBI As clsBudgetitem)
+        Public Sub CopyTo(ByRef pBI As clsBudgetItem)
             pBI.mintAmount = mintAmount
             pBI.mintAmount2 = mintAmount2
             pBI.AvoidSaturday = mbAvoidSaturday
@@ -424,14 +424,14 @@ Public Class clsBIClass
         ''' Sets only this item's flag and does not tell the parent. clsBudgetItems.Dirty(False)
         ''' uses it to clear every item after a load or save.
         ''' </summary>
-        Friend Sub Dirty(Optional ByVal value As Boolean = TRUE)
+        Friend Sub Dirty(Optional ByVal value As Boolean = True)
             mbItemDirty = value
         End Sub
         ''' <summary>
         ''' Every setter funnels through here. Forwarding the flag lets schedule edits invalidate
         ''' generated transactions, while other edits only mark the list dirty.
         ''' </summary>
-        Private Sub ItemChanged(Optional ByVal AffectsGeneration As Boolean=FALSE)
+        Private Sub ItemChanged(Optional ByVal AffectsGeneration As Boolean=False)
             mbItemDirty = True
             If mParent IsNot Nothing Then
                 mParent.ItemChanged(AffectsGeneration)
@@ -683,7 +683,7 @@ Public Class clsBIClass
         ''' Set True only at the end of a complete GenerateTransactions run, and cleared by any
         ''' change that affects generation.
         ''' </summary>
-        Private mbTransactionsOK As Boolean = FALSE
+        Private mbTransactionsOK As Boolean = False
 
         Default Public ReadOnly Property Item(ByVal szkey As String) As clsBudgetItem
             Get
@@ -724,7 +724,7 @@ Public Class clsBIClass
                 MoveItem(newRowNum, Row)
             End If
             Add = newBudgetItem
-            ItemChanged(TRUE)
+            ItemChanged(True)
         End Function
 
         ''' <summary>
@@ -749,7 +749,7 @@ Public Class clsBIClass
             ' Only a non-empty list is marked changed. The reset gives the same empty shape as a
             ' new list, and the transactions in ATs are left as they are.
             If colBudgetItems.Count > 0 Then
-                ItemChanged(TRUE)
+                ItemChanged(True)
             End If
             colBudgetItems.Clear()
             ReDim maszBIList(0)
@@ -793,7 +793,7 @@ Public Class clsBIClass
                 maszBIList(intToRow) = Tmp
             Else
                 'moving up so shuffle everything down
-                For i = intFromrow - 1 To intToRow Step -1
+                For i = intFromRow - 1 To intToRow Step -1
                     maszBIList(i + 1) = maszBIList(i)
                 Next
                 maszBIList(intToRow) = Tmp
@@ -801,13 +801,13 @@ Public Class clsBIClass
             Return True
         End Function
 
-        Public Sub ItemChanged(Optional ByVal AffectsGeneration As Boolean=FALSE) 
+        Public Sub ItemChanged(Optional ByVal AffectsGeneration As Boolean=False) 
             ' Every item setter reports here. Any call marks the list dirty, and AffectsGeneration
             ' also clears TransactionsOK so callers can tell the transactions no longer match the
             ' items.
             mbDirty = True 
             if AffectsGeneration Then 
-                mbTransactionsOK = FALSE
+                mbTransactionsOK = False
             End If
         End Sub
 
@@ -871,10 +871,10 @@ Public Class clsBIClass
                 Next
                 ' Loading went through the setters and marked everything dirty. Clearing the flags
                 ' here means a freshly read file counts as unchanged.
-                Dirty(FALSE)
+                Dirty(False)
                 FileStream.close()
                 If gSettings.Trace Then Trace.WriteLine("ReadBIs:Count " & Count())
-                ReadBIs = TRUE
+                ReadBIs = True
 
             Catch
                 FileStream.Close()
@@ -942,11 +942,11 @@ Public Class clsBIClass
                     If Count() > 0 Then
                         For i = 0 To UBound(maszBIList)
                             OutputLine = item(maszBIList(i)).WriteCSVLine10()
-                            Outputstream.WriteLine(OutputLine)
+                            outputStream.WriteLine(OutputLine)
                         Next i
                     End If
                 End Using
-                Dirty(FALSE)
+                Dirty(False)
             Catch ex As Exception
                 DisplayMessage(Nothing,"Error saving file: " & ex.Message, MsgBoxStyle.Critical)
             End Try
@@ -965,7 +965,7 @@ Public Class clsBIClass
                     End If
                 Next
                 colBudgetItems.Remove(Key)
-                ItemChanged(TRUE)
+                ItemChanged(True)
                 Remove = True
             Else
                 Err.Raise(1001, "clsBIClass", "Remove:  no object with ID " & CStr(Key))
@@ -995,7 +995,7 @@ Public Class clsBIClass
                         End If
                     Next
                     colBudgetItems.Remove(Key)
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                     Remove = True
                 Else
                     Err.Raise(1003, "clsBIClass", "Remove:  Cannot remove object " & CStr(Key) & ". Only " & CStr(colBudgetItems.Count) & "object in collection.")
@@ -1010,7 +1010,7 @@ Public Class clsBIClass
         Public Sub RemoveAll()
             ' Same effect as Clear.
             If Count() > 0 Then
-                ItemChanged(TRUE)
+                ItemChanged(True)
             End If
             colBudgetItems.Clear()
             ReDim maszBIList(0)
@@ -1050,7 +1050,7 @@ Public Class clsBIClass
                         DateParts(2) = CStr(CDbl(DateParts(2)) + 2000)
                     End If
                     mszEndDate = Trim(DateParts(0)) & "/" & Trim(DateParts(1)) & "/" & Trim(DateParts(2))
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -1066,14 +1066,14 @@ Public Class clsBIClass
             End Set
         End Property
 
-        Public Sub Dirty(Optional ByVal value As Boolean = TRUE)
+        Public Sub Dirty(Optional ByVal value As Boolean = True)
             Dim i As Integer
             ' True marks only the list. False also clears every item, which load and save need for
             ' IsDirty to report False.
             mbDirty = value
             If mbDirty = False Then
                 For i = 1 To Count()
-                    Item(i).Dirty(FALSE)
+                    Item(i).Dirty(False)
                 Next
             End If
         End Sub
@@ -1087,7 +1087,7 @@ Public Class clsBIClass
                 Dim i As Integer
                 For i = 1 To Count()
                     If Item(i).IsDirty = True Then
-                        Return (TRUE)
+                        Return (True)
                     End If
                 Next
                 Return (False)
@@ -1115,7 +1115,7 @@ Public Class clsBIClass
                         DateParts(2) = CStr(CDbl(DateParts(2)) + 2000)
                     End If
                     mszStartDate = Trim(DateParts(0)) & "/" & Trim(DateParts(1)) & "/" & Trim(DateParts(2))
-                    ItemChanged(TRUE)
+                    ItemChanged(True)
                 End If
             End Set
         End Property
@@ -1466,7 +1466,7 @@ Public Class clsBIClass
                 Ret = "." & MyString
             Case Is > 2
                 Dim szCents, szDollars As String
-                szDollars = Left(Mystring, Len(MyString) - 2)
+                szDollars = Left(MyString, Len(MyString) - 2)
                 szCents = Right(MyString, 2)
                 Ret = szDollars & "." & szCents
             Case Else
