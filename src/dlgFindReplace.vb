@@ -523,7 +523,7 @@ Public Class dlgFindReplace
     Private Sub SaveValues()
         Dim bFound As Boolean = False
         Dim iLoop As Integer
-        Dim newThing1 As clsFindAndReplace.clsThing
+        Dim newFrom As clsFindAndReplace.clsThing
         If Trim(Common.gFindAndReplace.FromText) <> "" Then
             ' The history collections are 1-based, so the loop runs from 1 to Count.
             For iLoop = 1 To Common.gFindAndReplace.Froms.Count
@@ -533,13 +533,13 @@ Public Class dlgFindReplace
                 End If
             Next
             If Not bFound Then
-                newThing1 = Common.gFindAndReplace.Froms.Add
-                newThing1.This = Common.gFindAndReplace.FromText
+                newFrom = Common.gFindAndReplace.Froms.Add
+                newFrom.This = Common.gFindAndReplace.FromText
                 UpdateFroms()
             End If
         End If
         bFound = False
-        Dim newThing2 As clsFindAndReplace.clsThing
+        Dim newReplace As clsFindAndReplace.clsThing
         If Trim(Common.gFindAndReplace.ReplaceText) <> "" Then
             For iLoop = 1 To Common.gFindAndReplace.Replaces.Count
                 If Common.gFindAndReplace.ReplaceText = Common.gFindAndReplace.Replaces(iLoop).This Then
@@ -548,8 +548,8 @@ Public Class dlgFindReplace
                 End If
             Next
             If Not bFound Then
-                newThing2 = Common.gFindAndReplace.Replaces.Add
-                newThing2.This = Common.gFindAndReplace.ReplaceText
+                newReplace = Common.gFindAndReplace.Replaces.Add
+                newReplace.This = Common.gFindAndReplace.ReplaceText
                 UpdateReplaces()
             End If
         End If

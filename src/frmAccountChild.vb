@@ -653,7 +653,7 @@ Public Class frmAccountChild : Implements IChildForm
     ''' </summary>
     Private Sub UpdateDGVSelectionList()
         Dim intRow As Integer
-        Dim aa As clsATClass.clsAccountTransaction
+        Dim AT As clsATClass.clsAccountTransaction
         Dim s As clsSelectionClass.clsSelection
 
         If mbRestoringSelections Then
@@ -670,8 +670,8 @@ Public Class frmAccountChild : Implements IChildForm
         If DGV.SelectedRows.Count > 0 Then
             For intCount As Integer = 0 To DGV.SelectedRows.Count - 1
                 intRow = DGV.SelectedRows(intCount).Index
-                aa = ATs(ATs.ATList(intRow))
-                If mbHideOld AndAlso aa.Old Then
+                AT = ATs(ATs.ATList(intRow))
+                If mbHideOld AndAlso AT.Old Then
                     mVisibleRows.RemoveAll()
                     mbHideOld = False
                     lblOldHidden.Visible = False
@@ -1662,13 +1662,13 @@ Public Class frmAccountChild : Implements IChildForm
     ''' it, and selecting also starts editing through SelectionChanged.
     ''' </summary>
     Public Sub AddChildItem() Implements IChildForm.AddChildItem
-        Dim AA As clsATClass.clsAccountTransaction
+        Dim AT As clsATClass.clsAccountTransaction
         Try
-            AA = ATs.Add(-1)
-            AA.TransactionDate = mszLastValidDateEntered
+            AT = ATs.Add(-1)
+            AT.TransactionDate = mszLastValidDateEntered
             'selecting row
             UpdateDisplay() 'inserts row, but it cannot be selected until this calls UpdateDisplay
-            Dim intRow As Integer = AA.Row
+            Dim intRow As Integer = AT.Row
             DGV.ClearSelection()
             DGV.Rows(intRow).Selected = True
             UpdateDisplay()
@@ -1935,13 +1935,13 @@ Public Class frmAccountChild : Implements IChildForm
             mbHideOld = value
             Common.gSettings.HideOldTransactions = mbHideOld
             If mbHideOld Then
-                Dim AA As clsATClass.clsAccountTransaction
+                Dim AT As clsATClass.clsAccountTransaction
                 ' The list is held while old rows are deselected, so no deselection rebuilds it
                 ' and finds another old row still selected.
                 mbUpdatingSelectionList = True
                 For intRow = mSelections.Count To 1 Step -1
-                    AA = ATs(mSelections(intRow).RowID)
-                    If AA.Old Then
+                    AT = ATs(mSelections(intRow).RowID)
+                    If AT.Old Then
                         DGV.Rows(mSelections(intRow).Row).Selected = False
                     End If
                 Next
@@ -2051,7 +2051,7 @@ Public Class frmAccountChild : Implements IChildForm
         End If
         If My.Computer.Clipboard.ContainsData(Common.ACCOUNTDATA10) Then
             Dim aStrings() As String
-            Dim BT As clsATClass.clsAccountTransaction
+            Dim AT As clsATClass.clsAccountTransaction
             If mSelections.Count > 1 Then
                 Common.DisplayMessage(Nothing, "No more than one row can be selected", MsgBoxStyle.Exclamation)
                 Exit Sub
@@ -2066,12 +2066,12 @@ Public Class frmAccountChild : Implements IChildForm
             For intCount1 = 0 To UBound(aStrings)
                 If Trim(aStrings(intCount1)) <> "" Then
                     If blnAppend Then
-                        BT = ATs.Add(-1)
+                        AT = ATs.Add(-1)
                     Else
-                        BT = ATs.Add(intCount2)
+                        AT = ATs.Add(intCount2)
                         intCount2 += 1
                     End If
-                    BT.ReadCSVLine10(aStrings(intCount1))
+                    AT.ReadCSVLine10(aStrings(intCount1))
                 End If
             Next
 
