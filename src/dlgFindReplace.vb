@@ -454,9 +454,9 @@ Public Class dlgFindReplace
     ''' the tab pages and group boxes are not iterated here.
     ''' </summary>
     Private Sub dlgFindReplace_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ctlOnHelpForm1 As System.Windows.Forms.Control = Nothing
-        For Each ctlOnHelpForm1 In Controls  'Add help event Handler for each Control on the Form.
-            AddHandler ctlOnHelpForm1.HelpRequested, AddressOf ButtonHelp
+        Dim ctlOnForm As System.Windows.Forms.Control = Nothing
+        For Each ctlOnForm In Controls  'Add help event Handler for each Control on the Form.
+            AddHandler ctlOnForm.HelpRequested, AddressOf ButtonHelp
         Next
     End Sub
 #End Region

@@ -2041,11 +2041,11 @@ Public Class frmAccountChild : Implements IChildForm
     ''' </summary>
     Public Sub PasteChildItem() Implements IChildForm.PasteChildItem
         Dim szStuff As String = ""
-        Dim intCount1 As Integer = 0
-        Dim intCount2 As Integer = 0
+        Dim intCount As Integer = 0
+        Dim intInsertRow As Integer = 0
         Dim blnAppend As Boolean = False
         If mSelections.Count > 0 Then
-            intCount2 = mSelections(1).Row
+            intInsertRow = mSelections(1).Row
         Else
             blnAppend = True
         End If
@@ -2058,20 +2058,20 @@ Public Class frmAccountChild : Implements IChildForm
             End If
             szStuff = My.Computer.Clipboard.GetData(Common.ACCOUNTDATA10) & vbNewLine
             aStrings = Split(szStuff, vbCr)
-            For intCount1 = 0 To UBound(aStrings)
-                If Mid(aStrings(intCount1), 1, 1) = vbLf Then
-                    aStrings(intCount1) = Mid(aStrings(intCount1), 2)
+            For intCount = 0 To UBound(aStrings)
+                If Mid(aStrings(intCount), 1, 1) = vbLf Then
+                    aStrings(intCount) = Mid(aStrings(intCount), 2)
                 End If
-            Next intCount1
-            For intCount1 = 0 To UBound(aStrings)
-                If Trim(aStrings(intCount1)) <> "" Then
+            Next intCount
+            For intCount = 0 To UBound(aStrings)
+                If Trim(aStrings(intCount)) <> "" Then
                     If blnAppend Then
                         AT = ATs.Add(-1)
                     Else
-                        AT = ATs.Add(intCount2)
-                        intCount2 += 1
+                        AT = ATs.Add(intInsertRow)
+                        intInsertRow += 1
                     End If
-                    AT.ReadCSVLine10(aStrings(intCount1))
+                    AT.ReadCSVLine10(aStrings(intCount))
                 End If
             Next
 
