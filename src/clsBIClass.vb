@@ -71,11 +71,9 @@ Public Class clsBIClass
 
         Public Property Amount As String
             Get
-                Dim szValue As String
                 ' For example, 1250 cents gives "12.50" and 5 cents gives ".05", with no digit
                 ' before the point.
-                szValue = MakeCents(mintAmount)
-                Return szValue
+                Return MakeCents(mintAmount)
             End Get
             Set(ByVal Value As String)
                 Try
