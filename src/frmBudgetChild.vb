@@ -2347,10 +2347,12 @@ Partial Public Class frmBudgetChild
 #Region "Starting Balance"
 
     ''' <summary>
-    ''' Enter moves focus to the next control, which raises validation of the typed balance.
+    ''' Enter moves focus to the next control, which raises validation of the typed balance. Its
+    ''' key press is suppressed, so the box takes no line break.
     ''' </summary>
     Private Sub txtStartingBalance_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStartingBalance.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
             Me.SelectNextControl(Me.txtStartingBalance, True, True, False, True)
         End If
     End Sub

@@ -117,8 +117,9 @@ Public Class BudgetTests
                    Dim budget As frmBudgetChild = OpenBudget("balance.bud", SampleLines)
                    budget.txtStartingBalance.Focus()
                    budget.txtStartingBalance.Text = "1500.00"
-                   budget.DGV.Focus()
-                   UI.Pump()
+                   ' Enter moves on to the next control and leaves no line break in the box.
+                   UI.Keys(budget.txtStartingBalance, "{ENTER}")
+                   Assert.Equal("1500.00", budget.txtStartingBalance.Text)
                    Assert.True(budget.IsDirty)
                    Assert.Equal("7408.50", budget.txtEndingBalance.Text)
                    Program.MDI().mnuSave.PerformClick()

@@ -82,6 +82,20 @@ Public Module UI
         leaveTo.Focus()
     End Sub
 
+    ''' <summary>
+    ''' Sends keys, in SendKeys' notation, through Mono's keyboard as typed keys to the focused
+    ''' control. SendKeys itself sends to the active window, and under Xvfb, which runs no window
+    ''' manager, Mono knows none.
+    ''' </summary>
+    Public Sub Keys(ByVal box As Control, ByVal szKeys As String)
+        Const SHARED_MEMBER As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        box.Focus()
+        GetType(SendKeys).GetMethod("Parse", SHARED_MEMBER).Invoke(Nothing, {szKeys})
+        Dim queue As Object = GetType(SendKeys).GetField("keys", SHARED_MEMBER).GetValue(Nothing)
+        GetType(SendKeys).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendInput", SHARED_MEMBER).Invoke(Nothing, {box.Handle, queue})
+        Pump()
+    End Sub
+
     Public Function FindAll(Of T As Control)(ByVal parent As Control) As List(Of T)
         Dim found As New List(Of T)
         For Each c As Control In parent.Controls
